@@ -45,7 +45,7 @@ Partial Class NS_DischargeRequest
         Dim objHospBll As New HospitalBLL
         Dim strHospCode As String = ""
         Dim strRecTranId As String = ""
-        Dim strhosptransId As String = ""
+        strhosptransId = ""
         Dim objCeedBLL As New CeedBLL
         Dim strAuthId As String = ""
         Dim strXMLFileName As String = ""

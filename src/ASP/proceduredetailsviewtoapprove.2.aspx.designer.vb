@@ -8,69 +8,6 @@ Namespace ASP
 Partial Public Class insurance_proceduredetailsviewtoapprove_aspx
     Inherits Global.NS_DischargeRequest
 
-    '''<summary>
-    '''divPopUpSlide control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents divPopUpSlide As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    '''<summary>
-    '''txtDocMob control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents txtDocMob As Global.System.Web.UI.HtmlControls.HtmlInputText
-
-    '''<summary>
-    '''textMax control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents textMax As Global.System.Web.UI.WebControls.TextBox
-
-    '''<summary>
-    '''txtRemarks control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents txtRemarks As Global.System.Web.UI.HtmlControls.HtmlInputText
-
-    '''<summary>
-    '''divSmSPop control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents divSmSPop As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    '''<summary>
-    '''chkSign control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents chkSign As Global.System.Web.UI.HtmlControls.HtmlInputCheckBox
-
-    '''<summary>
-    '''Label1 control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents Label1 As Global.System.Web.UI.WebControls.Label
-
     <DebuggerNonUserCode()>
     Private Function __BuildControldivPopUpSlide() As HtmlGenericControl
         Dim ctrl As New HtmlGenericControl("div")
@@ -141,7 +78,7 @@ Partial Public Class insurance_proceduredetailsviewtoapprove_aspx
         Dim ctrl As New HtmlGenericControl("div")
         divSmSPop = ctrl
         ctrl.ID = "divSmSPop"
-        CType(ctrl, IAttributeAccessor).SetAttribute("style", "display: none;   cursor: pointer; display: block; background-color:white; ")
+        CType(ctrl, IAttributeAccessor).SetAttribute("style", "cursor: pointer; display: block; background-color:white; ")
         Dim docMobInput As HtmlInputText
         Dim messageBox As TextBox
         Dim remarksInput As HtmlInputText

@@ -1,0 +1,7 @@
+Namespace Cylaza.Mediware.CAS.Domain
+    Public Class HospitalBLL
+    End Class
+
+    Public Class EclaimResubmissionBLL
+    End Class
+End Namespace
