@@ -55,6 +55,7 @@ Public Class SaveTests
     <InlineData("past expiry", "Warning: Expiry date cannot be less than current date.")>
     <InlineData("no query", "Warning: Please enter query")>
     <InlineData("nothing", "Warning: Please change the status to approved or rejected or add query.")>
+    <InlineData("all with query", "Warning: Not able to add query for fully approved , please change status")>
     Public Sub InvalidDecisionsStopTheSaveAndStoreNothing(ByVal strCase As String, ByVal strMessage As String)
         Dim objBrowser As New Site()
         objBrowser.Open("101", "S", "P100")
@@ -65,12 +66,45 @@ Public Class SaveTests
             Case "bad expiry" : dicChanges = Approve(0, "AP-1", "31/02/2027")
             Case "past expiry" : dicChanges = Approve(0, "AP-1", Date.Today.AddDays(-1).ToString("dd/MM/yyyy"))
             Case "no query" : dicChanges = Approve(0, "AP-1", strExpiry) : dicChanges.Add("op_Status", "Q")
+            Case "all with query" : dicChanges = AllApproved() : dicChanges.Add("op_Status", "Q") : dicChanges.Add("txtQuery", "Why?")
             Case Else : dicChanges = New Dictionary(Of String, String)
         End Select
         Assert.Equal({strMessage}, Site.Messages(objBrowser.PostBack("btSave", dicChanges)))
         Assert.Equal("PD01=N,PD02=N,PD03=N", Marks())
         Assert.Equal(0L, CLng(Db.Value("SELECT count(*) FROM query_log WHERE inc_slno = 101")))
         Assert.Equal("S", CStr(Db.Value("SELECT inc_close FROM ins_request WHERE inc_slno = 101")))
+    End Sub
+
+    Private Shared Function AllApproved() As Dictionary(Of String, String)
+        Dim dicChanges As New Dictionary(Of String, String)
+        For intRow As Integer = 0 To 2
+            For Each objChange In Approve(intRow, "AP-" & intRow, strExpiry)
+                dicChanges.Add(objChange.Key, objChange.Value)
+            Next
+        Next
+        Return dicChanges
+    End Function
+
+    <Fact>
+    Public Sub ExpiryTodayAndFullApprovalAreSavedOnlyOnceConfirmed()
+        Dim objBrowser As New Site()
+        objBrowser.Open("101", "S", "P100")
+        Dim dicToday = Approve(0, "AP-1", Date.Today.ToString("dd/MM/yyyy"))
+        Dim strHtml = objBrowser.PostBack("btSave", dicToday)
+        Assert.Contains("Confirm();", strHtml.Substring(strHtml.IndexOf("<form")))
+        Assert.Equal("PD01=N,PD02=N,PD03=N", Marks())
+        dicToday.Add("hdnConfirm", "Yes")
+        Assert.Equal({"Success"}, Site.Messages(objBrowser.PostBack("btSave", dicToday)))
+        Assert.Equal("PD01=Y,PD02=N,PD03=N", Marks())
+        Db.Reset()
+        objBrowser.Open("101", "S", "P100")
+        strHtml = objBrowser.PostBack("btSave", AllApproved())
+        Assert.Contains("Confirm_st();", strHtml.Substring(strHtml.IndexOf("<form")))
+        Assert.Equal("PD01=N,PD02=N,PD03=N", Marks())
+        Dim dicAll = AllApproved()
+        dicAll.Add("hdnConfirm_st", "Yes")
+        Assert.Equal({"Success"}, Site.Messages(objBrowser.PostBack("btSave", dicAll)))
+        Assert.Equal("PD01=Y,PD02=Y,PD03=Y", Marks())
     End Sub
 
     <Fact>

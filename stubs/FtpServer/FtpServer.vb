@@ -74,7 +74,6 @@ Class FtpSession
     Private intId As Integer
     Private objReader As StreamReader
     Private objWriter As StreamWriter
-    Private strCurrentDir As String = "/"
     Private strGivenUser As String = Nothing
     Private blnLoggedIn As Boolean = False
     Private objPassive As TcpListener = Nothing
@@ -165,7 +164,7 @@ Class FtpSession
                         Reply("504 Command not implemented for that parameter.")
                     End If
                 Case "PWD"
-                    Reply("257 """ & strCurrentDir & """ is current directory.")
+                    Reply("257 ""/"" is current directory.")
                 Case "MKD"
                     Dim strVirtual As String = ResolveVirtual(strArg)
                     If strVirtual Is Nothing Then
@@ -208,11 +207,11 @@ Class FtpSession
         Return True
     End Function
 
-    ' Joins the argument with the current directory and normalises it to "/a/b".
+    ' Takes the argument from the root (the current directory, which the page never changes) and normalises it to "/a/b".
     ' Returns Nothing when ".." would leave the root.
     Private Function ResolveVirtual(ByVal strArg As String) As String
         Dim strFull As String = strArg.Trim()
-        If Not (strFull.StartsWith("/") OrElse strFull.StartsWith("\")) Then strFull = strCurrentDir & "/" & strFull
+        If Not (strFull.StartsWith("/") OrElse strFull.StartsWith("\")) Then strFull = "/" & strFull
         Dim lstParts As New List(Of String)
         For Each strPart As String In strFull.Split(New Char() {"/"c, "\"c})
             If strPart = "" OrElse strPart = "." Then Continue For
