@@ -1,5 +1,3 @@
-Imports Npgsql
-
 Namespace Cylaza.Mediware.CAS.Core.Data
     ''' <summary>
     ''' Runs parameterised SQL against the CAS database named by the "CASConnection" connection
@@ -10,44 +8,44 @@ Namespace Cylaza.Mediware.CAS.Core.Data
     Public Class ClassDbFunctions
         Implements IDisposable
 
-        Private objConnection As NpgsqlConnection
-        Private objTransaction As NpgsqlTransaction
+        Private objConnection As Npgsql.NpgsqlConnection
+        Private objTransaction As Npgsql.NpgsqlTransaction
 
-        Private Function Connection() As NpgsqlConnection
+        Private Function Connection() As Npgsql.NpgsqlConnection
             If objConnection Is Nothing Then
-                objConnection = New NpgsqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("CASConnection").ConnectionString)
+                objConnection = New Npgsql.NpgsqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("CASConnection").ConnectionString)
                 objConnection.Open()
             End If
             Return objConnection
         End Function
 
-        Private Function NewCommand(ByVal strSql As String, ByVal arrParams() As NpgsqlParameter) As NpgsqlCommand
-            Dim objCommand As New NpgsqlCommand(strSql, Connection(), objTransaction)
+        Private Function NewCommand(ByVal strSql As String, ByVal arrParams() As Npgsql.NpgsqlParameter) As Npgsql.NpgsqlCommand
+            Dim objCommand As New Npgsql.NpgsqlCommand(strSql, Connection(), objTransaction)
             objCommand.Parameters.AddRange(arrParams)
             Return objCommand
         End Function
 
         ''' <summary>A parameter for the SQL text's @strName; Nothing is sent as NULL.</summary>
-        Public Shared Function Param(ByVal strName As String, ByVal objValue As Object) As NpgsqlParameter
-            Return New NpgsqlParameter(strName, If(objValue, DBNull.Value))
+        Public Shared Function Param(ByVal strName As String, ByVal objValue As Object) As Npgsql.NpgsqlParameter
+            Return New Npgsql.NpgsqlParameter(strName, If(objValue, DBNull.Value))
         End Function
 
-        Public Function GetDataTable(ByVal strSql As String, ByVal ParamArray arrParams() As NpgsqlParameter) As DataTable
+        Public Function GetDataTable(ByVal strSql As String, ByVal ParamArray arrParams() As Npgsql.NpgsqlParameter) As DataTable
             Dim dtResult As New DataTable()
-            Using objAdapter As New NpgsqlDataAdapter(NewCommand(strSql, arrParams))
+            Using objAdapter As New Npgsql.NpgsqlDataAdapter(NewCommand(strSql, arrParams))
                 objAdapter.Fill(dtResult)
             End Using
             Return dtResult
         End Function
 
-        Public Function ExecuteNonQuery(ByVal strSql As String, ByVal ParamArray arrParams() As NpgsqlParameter) As Integer
-            Using objCommand As NpgsqlCommand = NewCommand(strSql, arrParams)
+        Public Function ExecuteNonQuery(ByVal strSql As String, ByVal ParamArray arrParams() As Npgsql.NpgsqlParameter) As Integer
+            Using objCommand As Npgsql.NpgsqlCommand = NewCommand(strSql, arrParams)
                 Return objCommand.ExecuteNonQuery()
             End Using
         End Function
 
-        Public Function ExecuteScalar(ByVal strSql As String, ByVal ParamArray arrParams() As NpgsqlParameter) As Object
-            Using objCommand As NpgsqlCommand = NewCommand(strSql, arrParams)
+        Public Function ExecuteScalar(ByVal strSql As String, ByVal ParamArray arrParams() As Npgsql.NpgsqlParameter) As Object
+            Using objCommand As Npgsql.NpgsqlCommand = NewCommand(strSql, arrParams)
                 Return objCommand.ExecuteScalar()
             End Using
         End Function

@@ -1,6 +1,3 @@
-Imports System.Globalization
-Imports System.IO
-
 Namespace Cylaza.Mediware.CAS.Core
     ''' <summary>
     ''' Helpers shared by the CAS pages: the error log, client scripts, the signed-in session and
@@ -13,16 +10,16 @@ Namespace Cylaza.Mediware.CAS.Core
         ''' (Logs\ErrorLog_yyyyMMdd.log). strModule and strUser are written when given.
         ''' </summary>
         Public Sub AddToLogFile(ByVal strMessage As String, ByVal ex As Exception, ByVal strModule As String, ByVal strUser As String)
-            Dim strFolder As String = Path.Combine(HttpRuntime.AppDomainAppPath, "Logs")
+            Dim strFolder As String = IO.Path.Combine(HttpRuntime.AppDomainAppPath, "Logs")
             Dim strLine As New System.Text.StringBuilder()
-            strLine.Append(DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture))
+            strLine.Append(DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture))
             If strModule <> "" Then strLine.Append(" [" & strModule & "]")
             If strUser <> "" Then strLine.Append(" (" & strUser & ")")
             strLine.AppendLine(" " & strMessage)
             If ex IsNot Nothing Then strLine.AppendLine(ex.ToString())
             SyncLock GetType(GenFunction)
-                Directory.CreateDirectory(strFolder)
-                File.AppendAllText(Path.Combine(strFolder, "ErrorLog_" & DateTime.Now.ToString("yyyyMMdd", CultureInfo.InvariantCulture) & ".log"), strLine.ToString())
+                IO.Directory.CreateDirectory(strFolder)
+                IO.File.AppendAllText(IO.Path.Combine(strFolder, "ErrorLog_" & DateTime.Now.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture) & ".log"), strLine.ToString())
             End SyncLock
         End Sub
 
@@ -52,7 +49,7 @@ Namespace Cylaza.Mediware.CAS.Core
         ''' <summary>Reads strText in the given format; False, and dtResult untouched, when it does not fit.</summary>
         Public Function ConvertToDate(ByVal strText As String, ByRef dtResult As Date, ByVal strFormat As String) As Boolean
             Dim dtParsed As Date
-            If Date.TryParseExact(Trim(strText), strFormat, CultureInfo.InvariantCulture, DateTimeStyles.None, dtParsed) Then
+            If Date.TryParseExact(Trim(strText), strFormat, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dtParsed) Then
                 dtResult = dtParsed
                 Return True
             End If

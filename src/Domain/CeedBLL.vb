@@ -1,7 +1,3 @@
-Imports System.Globalization
-Imports System.Xml
-Imports P = Cylaza.Mediware.CAS.Core.Data.ClassDbFunctions
-
 Namespace Cylaza.Mediware.CAS.Domain
     ''' <summary>E-authorizations of out-patient visits and the e-claim post office's answers (the CEED log).</summary>
     Public Class CeedBLL
@@ -25,18 +21,18 @@ Namespace Cylaza.Mediware.CAS.Domain
                     "SELECT ic.inc_payer_id, r.ins_policyno, d.doc_license, v.vsd_date, r.inc_slno FROM visit v " &
                     "JOIN doctor d ON d.do_code = @docode LEFT JOIN ins_request r ON r.vsc_slno = v.vsc_slno AND r.pt_no = v.pt_no " &
                     "LEFT JOIN insurance_company ic ON ic.in_code = r.in_code WHERE v.vsc_slno = @visit AND v.pt_no = @ptno ORDER BY r.inc_slno DESC LIMIT 1",
-                    P.Param("docode", strDoCode), P.Param("visit", CInt(strVisitNo)), P.Param("ptno", strPtNo))
+                    ClassDbFunctions.Param("docode", strDoCode), ClassDbFunctions.Param("visit", CInt(strVisitNo)), ClassDbFunctions.Param("ptno", strPtNo))
                 If dtRequest.Rows.Count = 0 Then Throw New ArgumentException("No visit " & strVisitNo & " of patient " & strPtNo)
                 Dim drRequest As DataRow = dtRequest.Rows(0)
-                Dim strNow As String = DateTime.Now.ToString("dd/MM/yyyy HH:mm", CultureInfo.InvariantCulture)
+                Dim strNow As String = DateTime.Now.ToString("dd/MM/yyyy HH:mm", Globalization.CultureInfo.InvariantCulture)
                 If blnCancel Then
                     strAuthId = If(objOpConsult.eAuthID, "")
                 Else
-                    strAuthId = objHospital.HospitalSenderID & "-" & strVisitNo & "-" & DateTime.Now.ToString("yyyyMMddHHmmss", CultureInfo.InvariantCulture)
+                    strAuthId = objHospital.HospitalSenderID & "-" & strVisitNo & "-" & DateTime.Now.ToString("yyyyMMddHHmmss", Globalization.CultureInfo.InvariantCulture)
                 End If
 
                 Dim objText As New IO.MemoryStream()
-                Using objXml As XmlWriter = XmlWriter.Create(objText, New XmlWriterSettings With {.Indent = True, .Encoding = New Text.UTF8Encoding(False)})
+                Using objXml As System.Xml.XmlWriter = System.Xml.XmlWriter.Create(objText, New System.Xml.XmlWriterSettings With {.Indent = True, .Encoding = New Text.UTF8Encoding(False)})
                     objXml.WriteStartElement("Prior.Request")
                     objXml.WriteStartElement("Header")
                     objXml.WriteElementString("SenderID", objHospital.HospitalSenderID)
@@ -50,7 +46,7 @@ Namespace Cylaza.Mediware.CAS.Domain
                     objXml.WriteElementString("ID", strAuthId)
                     objXml.WriteElementString("MemberID", drRequest("ins_policyno").ToString())
                     objXml.WriteElementString("PayerID", drRequest("inc_payer_id").ToString())
-                    objXml.WriteElementString("DateOrdered", CDate(drRequest("vsd_date")).ToString("dd/MM/yyyy HH:mm", CultureInfo.InvariantCulture))
+                    objXml.WriteElementString("DateOrdered", CDate(drRequest("vsd_date")).ToString("dd/MM/yyyy HH:mm", Globalization.CultureInfo.InvariantCulture))
                     objXml.WriteElementString("Clinician", drRequest("doc_license").ToString())
                     Dim intActivity As Integer = 0
                     For Each strCode As String In If(arrCodes, New String() {})
@@ -58,7 +54,7 @@ Namespace Cylaza.Mediware.CAS.Domain
                         Dim dtLine As DataTable = objDb.GetDataTable(
                             "SELECT pm.cpt_code, pr.prn_qty, round(pr.prn_qty * pr.scn_oprate * (100 - pr.scn_discountper) / 100, 2) AS net " &
                             "FROM procedure_master pm LEFT JOIN ins_procedure pr ON pr.pd_code = pm.pd_code AND pr.inc_slno = @slno WHERE pm.pd_code = @pdcode",
-                            P.Param("slno", drRequest("inc_slno")), P.Param("pdcode", strCode))
+                            ClassDbFunctions.Param("slno", drRequest("inc_slno")), ClassDbFunctions.Param("pdcode", strCode))
                         intActivity += 1
                         objXml.WriteStartElement("Activity")
                         objXml.WriteElementString("ID", intActivity.ToString())
@@ -71,7 +67,7 @@ Namespace Cylaza.Mediware.CAS.Domain
                         Else
                             objXml.WriteElementString("Code", dtLine.Rows(0)("cpt_code").ToString())
                             objXml.WriteElementString("Quantity", If(IsDBNull(dtLine.Rows(0)("prn_qty")), "1", dtLine.Rows(0)("prn_qty").ToString()))
-                            objXml.WriteElementString("Net", If(IsDBNull(dtLine.Rows(0)("net")), "0.00", CDec(dtLine.Rows(0)("net")).ToString("0.00", CultureInfo.InvariantCulture)))
+                            objXml.WriteElementString("Net", If(IsDBNull(dtLine.Rows(0)("net")), "0.00", CDec(dtLine.Rows(0)("net")).ToString("0.00", Globalization.CultureInfo.InvariantCulture)))
                         End If
                         objXml.WriteElementString("OrderingClinician", drRequest("doc_license").ToString())
                         objXml.WriteEndElement()
@@ -96,9 +92,9 @@ Namespace Cylaza.Mediware.CAS.Domain
             Using objDb As New ClassDbFunctions()
                 Return objDb.ExecuteNonQuery(
                     "INSERT INTO ceed_log (vsc_slno, pt_no, do_code, us_code, cld_filename, clc_msg) VALUES (@visit, @ptno, @docode, @user, @file, @msg)",
-                    P.Param("visit", objOpConsult.VisitSlNo), P.Param("ptno", objOpConsult.PatientNo), P.Param("docode", objOpConsult.DoctorCode),
-                    P.Param("user", If(objOpConsult.UserCode, HttpContext.Current.Session("UserCode"))), P.Param("file", objOpConsult.eAuthFileName),
-                    P.Param("msg", strMessage)) = 1
+                    ClassDbFunctions.Param("visit", objOpConsult.VisitSlNo), ClassDbFunctions.Param("ptno", objOpConsult.PatientNo), ClassDbFunctions.Param("docode", objOpConsult.DoctorCode),
+                    ClassDbFunctions.Param("user", If(objOpConsult.UserCode, HttpContext.Current.Session("UserCode"))), ClassDbFunctions.Param("file", objOpConsult.eAuthFileName),
+                    ClassDbFunctions.Param("msg", strMessage)) = 1
             End Using
         End Function
 
@@ -108,7 +104,7 @@ Namespace Cylaza.Mediware.CAS.Domain
                 Return objDb.GetDataTable(
                     "SELECT cld_edtdate AS ""CLD_EDTDATE"", clc_msg AS ""CLC_MSG"" FROM ceed_log WHERE pt_no = @ptno AND do_code = @docode AND vsc_slno = @visit " &
                     "ORDER BY cld_edtdate, cld_slno",
-                    P.Param("ptno", strPtNo), P.Param("docode", strDoCode), P.Param("visit", strVisitNo))
+                    ClassDbFunctions.Param("ptno", strPtNo), ClassDbFunctions.Param("docode", strDoCode), ClassDbFunctions.Param("visit", strVisitNo))
             End Using
         End Function
     End Class
@@ -120,7 +116,7 @@ Namespace Cylaza.Mediware.CAS.Domain
             Dim objVisit As New OpConsultDto With {.VisitSlNo = strVisitNo, .PatientNo = strPtNo, .DoctorCode = strDoCode}
             Using objDb As New ClassDbFunctions()
                 Dim dtVisit As DataTable = objDb.GetDataTable("SELECT vsd_date, vsc_eauthid FROM visit WHERE vsc_slno = @visit AND pt_no = @ptno",
-                                                              P.Param("visit", CInt(strVisitNo)), P.Param("ptno", strPtNo))
+                                                              ClassDbFunctions.Param("visit", CInt(strVisitNo)), ClassDbFunctions.Param("ptno", strPtNo))
                 If dtVisit.Rows.Count > 0 Then
                     objVisit.VisitDate = dtVisit.Rows(0)("vsd_date")
                     objVisit.eAuthID = dtVisit.Rows(0)("vsc_eauthid").ToString()
@@ -136,7 +132,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         Public Function UpdateAuthorizationID(ByVal objOpConsult As OpConsultDto, ByVal blnSet As Boolean) As Boolean
             Using objDb As New ClassDbFunctions()
                 Return objDb.ExecuteNonQuery("UPDATE visit SET vsc_eauthid = @authid WHERE vsc_slno = @visit",
-                                             P.Param("authid", If(blnSet, objOpConsult.eAuthID, Nothing)), P.Param("visit", CInt(objOpConsult.VisitSlNo))) = 1
+                                             ClassDbFunctions.Param("authid", If(blnSet, objOpConsult.eAuthID, Nothing)), ClassDbFunctions.Param("visit", CInt(objOpConsult.VisitSlNo))) = 1
             End Using
         End Function
     End Class

@@ -1,5 +1,3 @@
-Imports P = Cylaza.Mediware.CAS.Core.Data.ClassDbFunctions
-
 Namespace Cylaza.Mediware.CAS.Domain
     ''' <summary>
     ''' Procedure pre-approval requests: the request with its documents, procedures, claim forms and
@@ -29,7 +27,7 @@ Namespace Cylaza.Mediware.CAS.Domain
                     "LEFT JOIN scheme s ON s.sc_code = r.sc_code " &
                     "LEFT JOIN ins_documents doc ON doc.inc_slno = r.inc_slno AND doc.idc_removed = 'N' " &
                     "WHERE r.inc_slno = @slno ORDER BY doc.idn_sequence",
-                    P.Param("slno", CInt(strSlno)))
+                    ClassDbFunctions.Param("slno", CInt(strSlno)))
             End Using
         End Function
 
@@ -46,7 +44,7 @@ Namespace Cylaza.Mediware.CAS.Domain
                 Return objDb.GetDataTable(
                     "SELECT sfilepath AS ""sfilepath"", inc_slno AS ""INC_SLNO"", pdnslno AS ""pdnslno"" FROM claim_files " &
                     "WHERE inc_slno = @slno AND pt_no = @ptno AND removed = 'N' ORDER BY pdnslno",
-                    P.Param("slno", CInt(strSlno)), P.Param("ptno", strPtNo))
+                    ClassDbFunctions.Param("slno", CInt(strSlno)), ClassDbFunctions.Param("ptno", strPtNo))
             End Using
         End Function
 
@@ -57,7 +55,7 @@ Namespace Cylaza.Mediware.CAS.Domain
                 Dim dtFlags As DataTable = objDb.GetDataTable(
                     "SELECT (SELECT hoc_eauth FROM hospital WHERE ho_code = @ho), (SELECT inc_eauth FROM insurance_company WHERE in_code = @ins), " &
                     "(SELECT tpa_eauth FROM tpa WHERE tp_code = @tpa)",
-                    P.Param("ho", strHoCode), P.Param("ins", strInCode), P.Param("tpa", strTpCode))
+                    ClassDbFunctions.Param("ho", strHoCode), ClassDbFunctions.Param("ins", strInCode), ClassDbFunctions.Param("tpa", strTpCode))
                 If Not IsDBNull(dtFlags.Rows(0)(0)) Then objFlags.ClinicFlag = dtFlags.Rows(0)(0)
                 If Not IsDBNull(dtFlags.Rows(0)(1)) Then objFlags.InsuranceFlag = dtFlags.Rows(0)(1)
                 If Not IsDBNull(dtFlags.Rows(0)(2)) Then objFlags.TPAFlag = dtFlags.Rows(0)(2)
@@ -83,7 +81,7 @@ Namespace Cylaza.Mediware.CAS.Domain
                     "FROM ins_procedure pr JOIN ins_request r ON r.inc_slno = pr.inc_slno JOIN procedure_master pm ON pm.pd_code = pr.pd_code " &
                     "LEFT JOIN procedure_category pc ON pc.pc_code = pm.pc_code " &
                     "WHERE pr.inc_slno = @slno AND pr.ins_mark = ANY(@marks) AND (@eauth <> 'Y' OR pr.prn_eauth = 'Y') ORDER BY pr.prn_sino",
-                    P.Param("slno", CInt(strSlno)), P.Param("marks", strMarks.Split(","c)), P.Param("eauth", strEAuth))
+                    ClassDbFunctions.Param("slno", CInt(strSlno)), ClassDbFunctions.Param("marks", strMarks.Split(","c)), ClassDbFunctions.Param("eauth", strEAuth))
             End Using
             Dim strWebPath As String = Getweblink().Rows(0)(0).ToString()
             For Each drProc As DataRow In dtProc.Rows
@@ -109,7 +107,7 @@ Namespace Cylaza.Mediware.CAS.Domain
             Using objDb As New ClassDbFunctions()
                 Return objDb.GetDataTable(
                     "SELECT bmc_slno AS ""BMC_SLNO"" FROM bill_procedure WHERE pt_no = @ptno AND do_code = @docode AND pd_code = @pdcode AND inc_slno = @slno",
-                    P.Param("ptno", strPtNo), P.Param("docode", strDoCode), P.Param("pdcode", strPdCode), P.Param("slno", CInt(strSlno)))
+                    ClassDbFunctions.Param("ptno", strPtNo), ClassDbFunctions.Param("docode", strDoCode), ClassDbFunctions.Param("pdcode", strPdCode), ClassDbFunctions.Param("slno", CInt(strSlno)))
             End Using
         End Function
 
@@ -134,7 +132,7 @@ Namespace Cylaza.Mediware.CAS.Domain
                             "SELECT d.doc_mail AS ""DocMail"", u.usc_mail AS ""UserMail"", d.doc_mobile AS ""DOC_MOBILE"", " &
                             "u.usc_mobileno AS ""USC_MOBILENO"", r.us_code AS ""US_CODE"" FROM ins_request r JOIN doctor d ON d.do_code = r.do_code " &
                             "LEFT JOIN users u ON u.us_code = r.us_code WHERE r.inc_slno = @slno",
-                            P.Param("slno", CInt(strSlno)))
+                            ClassDbFunctions.Param("slno", CInt(strSlno)))
                     Case Else
                         Throw New ArgumentException("No mail details for module " & strModule)
                 End Select
@@ -155,7 +153,7 @@ Namespace Cylaza.Mediware.CAS.Domain
                     "u.usc_name AS ""USC_NAME"", q.iqc_query AS ""QUERY"", q.iqc_filepath AS ""FILEPATH"", q.iqc_queryaskto AS ""IQC_QUERYASKTO"", q.iqc_slno " &
                     "FROM query_log q LEFT JOIN users u ON u.us_code = q.us_code WHERE q.inc_slno = @slno AND q.iqc_type = @type) x " &
                     "WHERE @querytype = '' OR x.""IQC_QUERYTYPE"" = @querytype ORDER BY x.""QDATETIME"", x.iqc_slno",
-                    P.Param("slno", CInt(strSlno)), P.Param("type", strType), P.Param("querytype", strQueryType))
+                    ClassDbFunctions.Param("slno", CInt(strSlno)), ClassDbFunctions.Param("type", strType), ClassDbFunctions.Param("querytype", strQueryType))
             End Using
         End Function
 
@@ -190,22 +188,22 @@ Namespace Cylaza.Mediware.CAS.Domain
                         objDb.ExecuteNonQuery(
                             "UPDATE ins_procedure SET ins_mark = @mark, ins_approvalcode = @code, ins_appdate = @appdate, prd_appexpdate = @expdate, " &
                             "prc_insremarks = @remarks, docremarks = @docremarks, prn_us_code = @user WHERE inc_slno = @slno AND pd_code = @pdcode",
-                            P.Param("mark", If(blnApproved, "Y", "R")), P.Param("code", If(blnApproved, AsTyped(arrApprovalCodes(intIndex)), Nothing)),
-                            P.Param("appdate", CDate(arrApprovalDates(intIndex)).Date), P.Param("expdate", If(blnApproved, CObj(CDate(arrExpiryDates(intIndex)).Date), Nothing)),
-                            P.Param("remarks", AsTyped(arrRemarks(intIndex))), P.Param("docremarks", AsTyped(arrDoctorRemarks(intIndex))),
-                            P.Param("user", strUserCode), P.Param("slno", CInt(strSlno)), P.Param("pdcode", arrProcedures(intIndex)))
+                            ClassDbFunctions.Param("mark", If(blnApproved, "Y", "R")), ClassDbFunctions.Param("code", If(blnApproved, AsTyped(arrApprovalCodes(intIndex)), Nothing)),
+                            ClassDbFunctions.Param("appdate", CDate(arrApprovalDates(intIndex)).Date), ClassDbFunctions.Param("expdate", If(blnApproved, CObj(CDate(arrExpiryDates(intIndex)).Date), Nothing)),
+                            ClassDbFunctions.Param("remarks", AsTyped(arrRemarks(intIndex))), ClassDbFunctions.Param("docremarks", AsTyped(arrDoctorRemarks(intIndex))),
+                            ClassDbFunctions.Param("user", strUserCode), ClassDbFunctions.Param("slno", CInt(strSlno)), ClassDbFunctions.Param("pdcode", arrProcedures(intIndex)))
                     Next
-                    Dim dtLines As DataTable = objDb.GetDataTable("SELECT pd_code FROM ins_procedure WHERE inc_slno = @slno ORDER BY prn_sino", P.Param("slno", CInt(strSlno)))
+                    Dim dtLines As DataTable = objDb.GetDataTable("SELECT pd_code FROM ins_procedure WHERE inc_slno = @slno ORDER BY prn_sino", ClassDbFunctions.Param("slno", CInt(strSlno)))
                     For intRow As Integer = 0 To Math.Min(arrProcedureFiles.Length, dtLines.Rows.Count) - 1
                         If arrProcedureFiles(intRow) <> "" Then
                             objDb.ExecuteNonQuery("UPDATE ins_procedure SET prn_filename = @file WHERE inc_slno = @slno AND pd_code = @pdcode",
-                                                  P.Param("file", arrProcedureFiles(intRow)), P.Param("slno", CInt(strSlno)), P.Param("pdcode", dtLines.Rows(intRow)("pd_code")))
+                                                  ClassDbFunctions.Param("file", arrProcedureFiles(intRow)), ClassDbFunctions.Param("slno", CInt(strSlno)), ClassDbFunctions.Param("pdcode", dtLines.Rows(intRow)("pd_code")))
                         End If
                     Next
                     objDb.ExecuteNonQuery("UPDATE ins_request SET inc_close = @status, ins_sign = @sign WHERE inc_slno = @slno",
-                                          P.Param("status", strStatus), P.Param("sign", strSign), P.Param("slno", CInt(strSlno)))
+                                          ClassDbFunctions.Param("status", strStatus), ClassDbFunctions.Param("sign", strSign), ClassDbFunctions.Param("slno", CInt(strSlno)))
                     Dim strVisitNo As String = objDb.ExecuteScalar("SELECT CASE WHEN inc_ipop = 'IP' THEN ip_no ELSE vsc_slno::text END FROM ins_request WHERE inc_slno = @slno",
-                                                                   P.Param("slno", CInt(strSlno))).ToString()
+                                                                   ClassDbFunctions.Param("slno", CInt(strSlno))).ToString()
                     Dim objQuerySlno As Object = Nothing
                     If strQuery <> "" Then
                         objQuerySlno = AddQueryLog(objDb, strSlno, "R", strStatus, strQuery, strAskTo, strRequestFiles, "Proc", strUserCode, strPtNo, strDoCode, strPatType, strVisitNo)
@@ -239,7 +237,7 @@ Namespace Cylaza.Mediware.CAS.Domain
                     Dim objQuerySlno As Object = AddQueryLog(objDb, strSlno, strType, strStatus, strQuery, strAskTo, strRequestFiles, strModule, strUserCode, strPtNo, strDoCode, strPatType, strVisitNo)
                     AddDocuments(objDb, strSlno, strRequestFiles, strStatus, objQuerySlno)
                     AddClaimFiles(objDb, strSlno, strPtNo, strPatType, strVisitNo, strClaimFiles)
-                    objDb.ExecuteNonQuery("UPDATE ins_request SET inc_close = @status WHERE inc_slno = @slno", P.Param("status", strStatus), P.Param("slno", CInt(strSlno)))
+                    objDb.ExecuteNonQuery("UPDATE ins_request SET inc_close = @status WHERE inc_slno = @slno", ClassDbFunctions.Param("status", strStatus), ClassDbFunctions.Param("slno", CInt(strSlno)))
                     objDb.CommitTransaction()
                 End Using
                 Return True
@@ -261,10 +259,10 @@ Namespace Cylaza.Mediware.CAS.Domain
                     Select Case strFileType
                         Case "A"
                             Return objDb.ExecuteNonQuery("UPDATE ins_documents SET idc_removed = 'Y' WHERE inc_slno = @slno AND idn_querysequence = @seq AND idc_removed = 'N'",
-                                                         P.Param("slno", CInt(strSlno)), P.Param("seq", CInt(strQuerySeq))) > 0
+                                                         ClassDbFunctions.Param("slno", CInt(strSlno)), ClassDbFunctions.Param("seq", CInt(strQuerySeq))) > 0
                         Case "C"
                             Return objDb.ExecuteNonQuery("UPDATE claim_files SET removed = 'Y' WHERE pdnslno = @slno AND removed = 'N'",
-                                                         P.Param("slno", CInt(strSlno))) > 0
+                                                         ClassDbFunctions.Param("slno", CInt(strSlno))) > 0
                     End Select
                 End Using
             Catch ex As Exception
@@ -306,10 +304,10 @@ Namespace Cylaza.Mediware.CAS.Domain
             Return objDb.ExecuteScalar(
                 "INSERT INTO query_log (inc_slno, iqc_type, iqc_status, iqc_query, iqc_queryaskto, iqc_filepath, iqc_module, us_code, pt_no, do_code, pat_type, visit_no) " &
                 "VALUES (@slno, @type, @status, @query, @askto, @files, @module, @user, @ptno, @docode, @pattype, @visit) RETURNING iqc_slno",
-                P.Param("slno", CInt(strSlno)), P.Param("type", strType), P.Param("status", strStatus), P.Param("query", strQuery),
-                P.Param("askto", If(strStatus = "S" OrElse strStatus = "W", Nothing, strAskTo)), P.Param("files", If(arrFiles.Length = 0, Nothing, String.Join(",", arrFiles))),
-                P.Param("module", strModule), P.Param("user", strUserCode), P.Param("ptno", strPtNo), P.Param("docode", strDoCode),
-                P.Param("pattype", strPatType), P.Param("visit", strVisitNo))
+                ClassDbFunctions.Param("slno", CInt(strSlno)), ClassDbFunctions.Param("type", strType), ClassDbFunctions.Param("status", strStatus), ClassDbFunctions.Param("query", strQuery),
+                ClassDbFunctions.Param("askto", If(strStatus = "S" OrElse strStatus = "W", Nothing, strAskTo)), ClassDbFunctions.Param("files", If(arrFiles.Length = 0, Nothing, String.Join(",", arrFiles))),
+                ClassDbFunctions.Param("module", strModule), ClassDbFunctions.Param("user", strUserCode), ClassDbFunctions.Param("ptno", strPtNo), ClassDbFunctions.Param("docode", strDoCode),
+                ClassDbFunctions.Param("pattype", strPatType), ClassDbFunctions.Param("visit", strVisitNo))
         End Function
 
         Private Shared Sub AddDocuments(ByVal objDb As ClassDbFunctions, ByVal strSlno As String, ByVal strRequestFiles As String, ByVal strStatus As String, ByVal objQuerySlno As Object)
@@ -317,14 +315,14 @@ Namespace Cylaza.Mediware.CAS.Domain
                 objDb.ExecuteNonQuery(
                     "INSERT INTO ins_documents (inc_slno, idn_querysequence, idc_filename, idc_status, iqc_slno) " &
                     "SELECT @slno, COALESCE(MAX(idn_querysequence), 0) + 1, @file, @status, @query FROM ins_documents WHERE inc_slno = @slno",
-                    P.Param("slno", CInt(strSlno)), P.Param("file", strFile), P.Param("status", strStatus), P.Param("query", objQuerySlno))
+                    ClassDbFunctions.Param("slno", CInt(strSlno)), ClassDbFunctions.Param("file", strFile), ClassDbFunctions.Param("status", strStatus), ClassDbFunctions.Param("query", objQuerySlno))
             Next
         End Sub
 
         Private Shared Sub AddClaimFiles(ByVal objDb As ClassDbFunctions, ByVal strSlno As String, ByVal strPtNo As String, ByVal strPatType As String, ByVal strVisitNo As String, ByVal strClaimFiles As String)
             For Each strFile As String In FileNames(strClaimFiles)
                 objDb.ExecuteNonQuery("INSERT INTO claim_files (inc_slno, pt_no, pat_type, visit_no, sfilepath) VALUES (@slno, @ptno, @pattype, @visit, @file)",
-                                      P.Param("slno", CInt(strSlno)), P.Param("ptno", strPtNo), P.Param("pattype", strPatType), P.Param("visit", strVisitNo), P.Param("file", strFile))
+                                      ClassDbFunctions.Param("slno", CInt(strSlno)), ClassDbFunctions.Param("ptno", strPtNo), ClassDbFunctions.Param("pattype", strPatType), ClassDbFunctions.Param("visit", strVisitNo), ClassDbFunctions.Param("file", strFile))
             Next
         End Sub
 
@@ -333,16 +331,16 @@ Namespace Cylaza.Mediware.CAS.Domain
                 objDb.ExecuteNonQuery(
                     "INSERT INTO mail_sms_queue (msq_type, pt_no, us_code, email_to, email_cc, email_bcc, email_from, email_subject, email_body, email_send, attachment) " &
                     "VALUES ('M', @ptno, @user, @to, @cc, @bcc, @from, @subject, @body, @send, @attachment)",
-                    P.Param("ptno", strPtNo), P.Param("user", strUserCode), P.Param("to", objMailSms.EmailTo), P.Param("cc", objMailSms.EmailCc),
-                    P.Param("bcc", objMailSms.EmailBcc), P.Param("from", objMailSms.EmailFrom), P.Param("subject", objMailSms.EmailSubject),
-                    P.Param("body", objMailSms.EmailBody), P.Param("send", objMailSms.EmailSend), P.Param("attachment", objMailSms.Attachement))
+                    ClassDbFunctions.Param("ptno", strPtNo), ClassDbFunctions.Param("user", strUserCode), ClassDbFunctions.Param("to", objMailSms.EmailTo), ClassDbFunctions.Param("cc", objMailSms.EmailCc),
+                    ClassDbFunctions.Param("bcc", objMailSms.EmailBcc), ClassDbFunctions.Param("from", objMailSms.EmailFrom), ClassDbFunctions.Param("subject", objMailSms.EmailSubject),
+                    ClassDbFunctions.Param("body", objMailSms.EmailBody), ClassDbFunctions.Param("send", objMailSms.EmailSend), ClassDbFunctions.Param("attachment", objMailSms.Attachement))
             Else
                 objDb.ExecuteNonQuery(
                     "INSERT INTO mail_sms_queue (msq_type, pt_no, us_code, mobile_no, message, remarks, send_date, sms_flag, created_date) " &
                     "VALUES ('S', @ptno, @user, @mobile, @message, @remarks, @senddate, @flag, @created)",
-                    P.Param("ptno", strPtNo), P.Param("user", strUserCode), P.Param("mobile", objMailSms.MobileNo), P.Param("message", objMailSms.Message),
-                    P.Param("remarks", objMailSms.Remarks), P.Param("senddate", objMailSms.SendDate), P.Param("flag", objMailSms.SmsFlag),
-                    P.Param("created", objMailSms.CreatedDate))
+                    ClassDbFunctions.Param("ptno", strPtNo), ClassDbFunctions.Param("user", strUserCode), ClassDbFunctions.Param("mobile", objMailSms.MobileNo), ClassDbFunctions.Param("message", objMailSms.Message),
+                    ClassDbFunctions.Param("remarks", objMailSms.Remarks), ClassDbFunctions.Param("senddate", objMailSms.SendDate), ClassDbFunctions.Param("flag", objMailSms.SmsFlag),
+                    ClassDbFunctions.Param("created", objMailSms.CreatedDate))
             End If
         End Sub
     End Class

@@ -1,5 +1,3 @@
-Imports P = Cylaza.Mediware.CAS.Core.Data.ClassDbFunctions
-
 Namespace Cylaza.Mediware.CAS.Domain
     ''' <summary>Settings of the hospital: its document store and the e-claim post office.</summary>
     Public Class SettingsBLL
@@ -35,7 +33,7 @@ Namespace Cylaza.Mediware.CAS.Domain
             Using objDb As New ClassDbFunctions()
                 Return objDb.GetDataTable(
                     "SELECT cmenu_uniqueid AS ""CMENU_UNIQUEID"" FROM user_menu WHERE ho_code = @ho AND us_code = @user AND module = @module AND menu_type = @type",
-                    P.Param("ho", strHoCode), P.Param("user", strUserCode), P.Param("module", strModule), P.Param("type", strMenuType))
+                    ClassDbFunctions.Param("ho", strHoCode), ClassDbFunctions.Param("user", strUserCode), ClassDbFunctions.Param("module", strModule), ClassDbFunctions.Param("type", strMenuType))
             End Using
         End Function
     End Class
@@ -48,7 +46,7 @@ Namespace Cylaza.Mediware.CAS.Domain
             Using objDb As New ClassDbFunctions()
                 Return objDb.GetDataTable(
                     "SELECT slno AS ""slno"", name AS ""Name"" FROM phy_file_category WHERE active = @active AND parent_slno = @parent ORDER BY slno",
-                    P.Param("active", strActive), P.Param("parent", intParent))
+                    ClassDbFunctions.Param("active", strActive), ClassDbFunctions.Param("parent", intParent))
             End Using
         End Function
     End Class
