@@ -279,7 +279,7 @@ Partial Class NS_DischargeRequest
             End Try
             If procStatus <> "" Then
                 objCeedBLL.SaveCEEDLog(objOpDtonew, procStatus & strErrorText)
-                btnCeed.Style.Remove("display")
+                btnCeed.Style("display") = "inline-block"
                 If strErrorText <> "" Then
                     Return False
                 End If

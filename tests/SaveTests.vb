@@ -24,11 +24,12 @@ Public Class SaveTests
         Next
         Assert.Equal({"Success"}, Site.Messages(objBrowser.PostBack("btSave", dicChanges)))
         Assert.Equal("PD01=Y,PD02=Y,PD03=N", Marks())
-        Dim drFirst = Db.Rows("SELECT ins_approvalcode, ins_appdate, prd_appexpdate, prn_us_code FROM ins_procedure WHERE inc_slno = 101 AND pd_code = 'PD01'").Rows(0)
+        Dim drFirst = Db.Rows("SELECT ins_approvalcode, ins_appdate, prd_appexpdate, prn_us_code, prc_insremarks FROM ins_procedure WHERE inc_slno = 101 AND pd_code = 'PD01'").Rows(0)
         Assert.Equal("AP-1", CStr(drFirst(0)))
         Assert.Equal(Date.Today, CDate(drFirst(1)))
         Assert.Equal(Date.Today.AddDays(30), CDate(drFirst(2)))
         Assert.Equal("U01", CStr(drFirst(3)))
+        Assert.Equal("", If(IsDBNull(drFirst(4)), "", CStr(drFirst(4))))
         Dim lstRows = Site.ProcRows(objBrowser.Open("101", "S", "P100"))
         Assert.Contains("class=""aspNetDisabled""", lstRows(0))
         Assert.Contains("value=""AP-2""", lstRows(1))
@@ -38,14 +39,17 @@ Public Class SaveTests
     <Fact>
     Public Sub RejectingStoresTheMarkAndTheRemarksAsTyped()
         Dim objBrowser As New Site()
-        objBrowser.Open("101", "S", "P100")
+        ' The browser sends what the box held (less the line break that opens it) with the typed text behind it.
+        Dim strBox As String = Site.Fields(objBrowser.Open("101", "S", "P100"))("grdProcDetls$ctl04$txtRemarks")
         Assert.Equal({"Success"}, Site.Messages(objBrowser.PostBack("btSave", New Dictionary(Of String, String) From {
-            {"2:ddlStatus", "Reject"}, {"2:txtRemarks", "Not covered; patient's plan"}})))
+            {"2:ddlStatus", "Reject"}, {"2:txtRemarks", strBox & "Not covered; patient's plan"}})))
         Dim drRow = Db.Rows("SELECT ins_mark, prc_insremarks, ins_approvalcode, prd_appexpdate FROM ins_procedure WHERE inc_slno = 101 AND pd_code = 'PD03'").Rows(0)
         Assert.Equal("R", CStr(drRow(0)))
         Assert.Equal("Not covered; patient's plan", CStr(drRow(1)))
         Assert.True(IsDBNull(drRow(2)) AndAlso IsDBNull(drRow(3)))
-        Assert.Contains("<option selected=""selected"" value=""Reject"">", Site.ProcRows(objBrowser.Open("101", "S", "P100"))(2))
+        Dim strHtml As String = objBrowser.Open("101", "S", "P100")
+        Assert.Contains("<option selected=""selected"" value=""Reject"">", Site.ProcRows(strHtml)(2))
+        Assert.Equal("Not covered; patient's plan", Site.Fields(strHtml)("grdProcDetls$ctl04$txtRemarks"))
     End Sub
 
     <Theory>

@@ -143,6 +143,18 @@ Namespace ASP
             remarksText = __BuildControl__control72()
             parser.AddParsedSubObject(remarksText)
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            "))
+            __ctrl.SetRenderMethodDelegate(New RenderMethod(AddressOf __Render__control69))
+        End Sub
+
+        ' Mono's TextBox writes the writer's indentation after the line break that opens a multi-line
+        ' box, into the box's text; the remarks box is written unindented, as .NET writes it.
+        Private Sub __Render__control69(ByVal __w As HtmlTextWriter, ByVal parameterContainer As Control)
+            Dim intIndent As Integer = __w.Indent
+            For Each ctrl As Control In parameterContainer.Controls
+                __w.Indent = If(TypeOf ctrl Is TextBox, 0, intIndent)
+                ctrl.RenderControl(__w)
+            Next
+            __w.Indent = intIndent
         End Sub
 
         <DebuggerNonUserCode()>
