@@ -149,7 +149,7 @@ Partial Class NS_DischargeRequest
             objInvBLL.UpdateAuthorizationID(objOCDtoNew, True)
             If procstatus <> "" Then
                 objweb.RunScript(Me, "$('#btnCeed').text('DHPO Response');", True)
-                objCeedBLL.SaveCEEDLog(objOCDto, procstatus & strErrorText)
+                objCeedBLL.SaveCEEDLog(objOCDtoNew, procstatus & strErrorText)
                 blnEauth = False
             Else
                 blnEauth = True
@@ -276,6 +276,7 @@ Partial Class NS_DischargeRequest
             Catch ex As Exception
                 objweb.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & Web.HttpContext.Current.Request.RawUrl, ex, "", "")
                 objweb.RunScript(Me, "$('#btnCeed').css('display', '');", True)
+                Return False
             End Try
             If procStatus <> "" Then
                 objCeedBLL.SaveCEEDLog(objOpDtonew, procStatus & strErrorText)
@@ -335,7 +336,7 @@ Partial Class NS_DischargeRequest
             Dim strUsername As String = objHospDto.FtpUserName
             Dim strPassword As String = objHospDto.FtpPassword
             filename = Path.GetFileName(filename)
-            sFilename = ptno & filename
+            sFilename = ptno.Replace("/", "_") & filename
             If Not IsPatientFolderName(ptno) OrElse Not Path.GetFullPath(tempath & sFilename).StartsWith(Path.GetFullPath(tempath), StringComparison.OrdinalIgnoreCase) Then
                 sFilename = ""
                 dicRes.Add("Flag", "Failure")
@@ -421,11 +422,11 @@ Partial Class NS_DischargeRequest
 
         Catch wbex As System.Net.WebException
             Dim resp As System.Net.FtpWebResponse = wbex.Response
-            resp.Close()
-            If resp.StatusCode = Net.FtpStatusCode.ActionNotTakenFileUnavailable Then
+            If resp IsNot Nothing Then resp.Close()
+            If resp IsNot Nothing AndAlso resp.StatusCode = Net.FtpStatusCode.ActionNotTakenFileUnavailable Then
                 If InStr(resp.StatusDescription, "The system cannot find the path specified") > 0 Then
-                    If FolderCreate1(patientfolder, userName, pass, ftpPath, patientfolder) Then
-                        If FolderCreate1(folder_name, userName, pass, ftpPath, patientfolder) Then
+                    If folder_name <> patientfolder AndAlso FolderCreate1(patientfolder, userName, pass, ftpPath, patientfolder) Then
+                        If FolderCreate1(folder_name, userName, pass, ftpPath, folder_name) Then
                             Return True
                         End If
                     Else
@@ -436,7 +437,7 @@ Partial Class NS_DischargeRequest
                 End If
 
             End If
-            resp.Close()
+            If resp IsNot Nothing Then resp.Close()
             Dim objweb As New GenFunction
             objweb.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & wbex.Message & " Exception Path : " & Web.HttpContext.Current.Request.RawUrl, wbex, "", "")
         End Try

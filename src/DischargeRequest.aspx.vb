@@ -44,6 +44,7 @@ Partial Class NS_DischargeRequest
             oStream.Write(FileBuffer, 0, FileBuffer.Length)
             oStream.Close()
             Dim oUploadRep As FtpWebResponse = DirectCast(oRequest.GetResponse(), FtpWebResponse)
+            oUploadRep.Close()
             Dim fi As New FileInfo(filename)
             If fi.Exists Then
                 ' The local file is deleted only after GetResponse returns, so a failed upload

@@ -110,7 +110,7 @@ Partial Public Class NS_DischargeRequest
                             ' This uses a twelve-hour clock with AM/PM, so 14:05:09 shows as
                             ' 02:05:09 PM. This format has three spaces between date and time,
                             ' while the others have one.
-                            sText &= "<i><strong>" & IIf(IsDBNull(dt.Rows(i).Item("QDATETIME")), "", Format(dt.Rows(i).Item("QDATETIME"), "dd/MM/yyyy   hh:mm:ss tt")) & "</strong></i></div>"
+                            sText &= "<i><strong>" & If(IsDBNull(dt.Rows(i).Item("QDATETIME")), "", Format(dt.Rows(i).Item("QDATETIME"), "dd/MM/yyyy   hh:mm:ss tt")) & "</strong></i></div>"
                             sText &= "<div class='Query' title='" & HtmlText(dt.Rows(i).Item("USC_NAME")) & "&nbsp;Asked :&nbsp;" & HtmlText(dt.Rows(i).Item("QUERY")) & "' >"
 
                             sText &= HtmlText(dt.Rows(i).Item("QUERY"))
@@ -149,7 +149,7 @@ Partial Public Class NS_DischargeRequest
                             If dt.Rows(i).Item("IQC_QUERYTYPE") <> "I" Then
                                 sText += "<img class='RUserType' title='External Query' style='width: 15px;' src='../img/Priority03.png' tooltip='External Query'>"
                             End If
-                            sText &= "<i><strong>" & IIf(IsDBNull(dt.Rows(i).Item("QDATETIME")), "", Format(dt.Rows(i).Item("QDATETIME"), "dd/MM/yyyy hh:mm:ss tt")) & "</strong></i></div>"
+                            sText &= "<i><strong>" & If(IsDBNull(dt.Rows(i).Item("QDATETIME")), "", Format(dt.Rows(i).Item("QDATETIME"), "dd/MM/yyyy hh:mm:ss tt")) & "</strong></i></div>"
                             sText &= "<div class='RQuery' title='" & HtmlText(dt.Rows(i).Item("USC_NAME")) & "&nbsp;Replied :&nbsp;" & HtmlText(dt.Rows(i).Item("QUERY")) & "' >"
                             sText &= HtmlText(dt.Rows(i).Item("QUERY"))
 
@@ -174,7 +174,7 @@ Partial Public Class NS_DischargeRequest
                             If dt.Rows(i).Item("IQC_QUERYTYPE") = "E" Then
                                 sText += "<span class='UserType' tooltip='External Query Submitted' style='background:#4D73FC !important'>Submitted</span>"
                             End If
-                            sText &= "<div>" & "<i><strong>" & IIf(IsDBNull(dt.Rows(i).Item("QDATETIME")), "", Format(dt.Rows(i).Item("QDATETIME"), "dd/MM/yyyy hh:mm:ss tt")) & "</strong></i></div>"
+                            sText &= "<div>" & "<i><strong>" & If(IsDBNull(dt.Rows(i).Item("QDATETIME")), "", Format(dt.Rows(i).Item("QDATETIME"), "dd/MM/yyyy hh:mm:ss tt")) & "</strong></i></div>"
                             sText &= "<div class='Query' title='" & HtmlText(dt.Rows(i).Item("USC_NAME")) & "&nbsp;Asked :&nbsp;" & HtmlText(dt.Rows(i).Item("QUERY")) & "' >"
                             sText &= HtmlText(dt.Rows(i).Item("QUERY"))
                             If Not IsDBNull(dt.Rows(i).Item("FILEPATH")) Then
@@ -224,7 +224,7 @@ Partial Public Class NS_DischargeRequest
                                 sText += "<img class='UserType' title='External Query' style='width: 15px;' src='../img/Priority03.png' tooltip='External Query'>"
                             End If
                             sText &= "<div>" & "<i><strong>&nbsp;&nbsp;" & HtmlText(dt.Rows(i).Item("USC_NAME")) & "&nbsp;Asked >" & "</strong></i> "
-                            sText &= "<i><strong>" & IIf(IsDBNull(dt.Rows(i).Item("QDATETIME")), "", Format(dt.Rows(i).Item("QDATETIME"), "dd/MM/yyyy hh:mm:ss tt")) & "</strong></i></div>"
+                            sText &= "<i><strong>" & If(IsDBNull(dt.Rows(i).Item("QDATETIME")), "", Format(dt.Rows(i).Item("QDATETIME"), "dd/MM/yyyy hh:mm:ss tt")) & "</strong></i></div>"
                             sText &= "<div class='Query' title='" & HtmlText(dt.Rows(i).Item("USC_NAME")) & "&nbsp;Asked :&nbsp;" & HtmlText(dt.Rows(i).Item("QUERY")) & "' >"
                             sText &= HtmlText(dt.Rows(i).Item("QUERY"))
                             If Not IsDBNull(dt.Rows(i).Item("FILEPATH")) Then
@@ -255,7 +255,7 @@ Partial Public Class NS_DischargeRequest
                             If dt.Rows(i).Item("IQC_QUERYTYPE") <> "I" Then
                                 sText += "<img class='RUserType' title='External Query' style='width: 15px;' src='../img/Priority03.png' tooltip='External Query'>"
                             End If
-                            sText &= " <i><strong>" & IIf(IsDBNull(dt.Rows(i).Item("QDATETIME")), "", Format(dt.Rows(i).Item("QDATETIME"), "dd/MM/yyyy hh:mm:ss tt")) & "</strong></i></div>"
+                            sText &= " <i><strong>" & If(IsDBNull(dt.Rows(i).Item("QDATETIME")), "", Format(dt.Rows(i).Item("QDATETIME"), "dd/MM/yyyy hh:mm:ss tt")) & "</strong></i></div>"
                             sText &= "<div class='RQuery' title='" & HtmlText(dt.Rows(i).Item("USC_NAME")) & "&nbsp;Replied :&nbsp;" & HtmlText(dt.Rows(i).Item("QUERY")) & "' >"
                             sText &= HtmlText(dt.Rows(i).Item("QUERY"))
                             If Not IsDBNull(dt.Rows(i).Item("FILEPATH")) Then
@@ -279,7 +279,7 @@ Partial Public Class NS_DischargeRequest
                             If dt.Rows(i).Item("IQC_QUERYTYPE") = "E" Then
                                 sText += "<span class='UserType' tooltip='External Query Submitted' style='background:#4D73FC !important'>Submitted</span>"
                             End If
-                            sText &= "<div>" & "<i><strong>" & IIf(IsDBNull(dt.Rows(i).Item("QDATETIME")), "", Format(dt.Rows(i).Item("QDATETIME"), "dd/MM/yyyy hh:mm:ss tt")) & "</strong></i></div>"
+                            sText &= "<div>" & "<i><strong>" & If(IsDBNull(dt.Rows(i).Item("QDATETIME")), "", Format(dt.Rows(i).Item("QDATETIME"), "dd/MM/yyyy hh:mm:ss tt")) & "</strong></i></div>"
                             sText &= "<div class='Query' title='" & HtmlText(dt.Rows(i).Item("USC_NAME")) & "&nbsp;Asked :&nbsp;" & HtmlText(dt.Rows(i).Item("QUERY")) & "' >"
                             sText &= HtmlText(dt.Rows(i).Item("QUERY"))
                             If Not IsDBNull(dt.Rows(i).Item("FILEPATH")) Then

@@ -162,7 +162,7 @@ Partial Public Class NS_DischargeRequest
         End If
         objDb = New ClassDbFunctions()
         Try
-            If txt_fileupload.HasFile Then
+            If Flag = "PD" AndAlso txt_fileupload.HasFile Then
                 If txt_fileupload.HasFile Then
                     sFileName = txt_fileupload.FileName
                     strOrgName = sFileName
@@ -185,6 +185,8 @@ Partial Public Class NS_DischargeRequest
                         RunScript("ShowError('Warning','File uploaded.');", False)
                         Return True
                     End If
+                    RunScript("ShowError('Warning','File could not be uploaded');", False)
+                    Return False
                 End If
             ElseIf txt_RepFileUpload.HasFile Then
                 sFileName = txt_RepFileUpload.FileName.Trim()
@@ -321,6 +323,7 @@ Partial Public Class NS_DischargeRequest
                     reqStream.Write(bytFile, 0, bytFile.Length)
                     reqStream.Close()
                     ftpResponse = CType(ftpRequest.GetResponse(), FtpWebResponse)
+                    ftpResponse.Close()
                     If IsDBNull(dtWebLink.Rows(0)(0)) Then
                         Throw New Exception("Feild HOC_WEB_IMAGEPATH in hospital table is empty")
                     End If
@@ -398,7 +401,7 @@ Partial Public Class NS_DischargeRequest
                                     Exit For
                                 End If
                             Next
-                            dtApp.Rows.Add(intRow + 1, strFile, strWebPath & "/" & folderName & "/" & strFile, grdProcDetls.DataKeys(0).Values(0).ToString(), "")
+                            dtApp.Rows.Add(intGrdRow + 1, strFile, strWebPath & "/" & folderName & "/" & strFile, grdProcDetls.DataKeys(0).Values(0).ToString(), "")
                             dtAppMerge.Merge(dtApp)
                             grdfilelist.DataSource = dtAppMerge
                             grdfilelist.DataBind()

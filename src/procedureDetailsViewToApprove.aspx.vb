@@ -36,10 +36,10 @@ Partial Class NS_DischargeRequest
             _Dt = objBll.GetInsuranceDetailsByProcedureId(Request.QueryString("Slno").ToString, Request("Status"), "")
             hdnSlno.Value = Request.QueryString("SlNo")
 
-            ' PT_NO, PTC_PTNAME and DOC_NAME are read without a null check. A null in any of them
-            ' throws and stops the rest of the load.
-            divLbl_pId.InnerText = _Dt.Rows(0)("PT_NO")
-            divLbl_PatientName.InnerText = _Dt.Rows(0)("PTC_PTNAME")
+            ' PT_NO, PTC_PTNAME and DOC_NAME are read through ToString, so a null in any of them
+            ' shows as an empty label and the rest of the load goes on.
+            divLbl_pId.InnerText = _Dt.Rows(0)("PT_NO").ToString()
+            divLbl_PatientName.InnerText = _Dt.Rows(0)("PTC_PTNAME").ToString()
             If IsDBNull(_Dt.Rows(0)("INC_DESC")) = False Then
                 divLbl_InsComp.InnerText = _Dt.Rows(0)("INC_DESC")
             End If
@@ -66,7 +66,7 @@ Partial Class NS_DischargeRequest
             If IsDBNull(_Dt.Rows(0)("INS_DATE")) = False Then
                 divLbl_reqDate.InnerText = _Dt.Rows(0)("INS_DATE")
             End If
-            divLbl_DocName.InnerText = _Dt.Rows(0)("DOC_NAME")
+            divLbl_DocName.InnerText = _Dt.Rows(0)("DOC_NAME").ToString()
 
             If IsDBNull(_Dt.Rows(0)("INS_PRIORITY")) = False Then
 

@@ -150,6 +150,7 @@ Partial Class NS_DischargeRequest
                     txtExDate = grdProcDetls.Rows(ind).FindControl("txtExDate")
                     If ddlStatus.Enabled = True Then
                         If ddlStatus.SelectedItem.Value = "Approve" Then
+                            If gen.ConvertToDate(CType(grdProcDetls.Rows(ind).FindControl("txtApprDate"), TextBox).Text, apprDt, "dd/MM/yyyy") = False Then apprDt = Date.Today
                             If txtExDate.Text = "" Then
                                 RunScript("ShowError('Warning','Please enter valid expiry date.');", False)
                                 txtExDate.Focus()
@@ -195,6 +196,7 @@ Partial Class NS_DischargeRequest
 
                         End If
                         If ddlStatus.SelectedItem.Value = "Approve" Then
+                            gen.ConvertToDate(txtExDate.Text, exDt, "dd/MM/yyyy")
                             break_cnt = break_cnt + 1
                             If exDt = Date.Today Then
                                 gen.RunScript(Me, "Confirm();", False)
@@ -374,10 +376,10 @@ Partial Class NS_DischargeRequest
                             Exit Sub
                         End If
 
-                        If textMax.Text = "" Then
-                            textMax.Text = Me.ViewState("MailBody")
+                        If hidtextMax.Value = "" Then
+                            hidtextMax.Value = Me.ViewState("MailBody")
                         End If
-                        txtRemarks.Value = "Approval Status"
+                        If hidtxtRemarks.Value = "" Then hidtxtRemarks.Value = "Approval Status"
                         Dim Pat_id As String = ""
                         Pat_id = divLbl_pId.InnerText
 
@@ -455,7 +457,8 @@ Partial Class NS_DischargeRequest
                     RunScript("ShowError('Warning','Please change the status to approved or rejected or add query.');", False)
                     Exit Sub
                 Else
-                    If insure.SaveQueryLog(grdProcDetls.DataKeys(0).Values(0).ToString, "R", actStatus, txtQuery.Value, hdnDoCode.Value, hdnPtNo.Value, qryAskTo.Value, Me.ViewState("items_cl"), hdnpatyp.Value, IIf(hdnpatyp.Value = "IP", hdnPtNo.Value, hdnvscslno.Value), "Proc", Me.ViewState("items_app")) = True Then
+                    actStatus = op_Status.Value
+                    If insure.SaveQueryLog(Request.QueryString("Slno").ToString, "R", actStatus, txtQuery.Value, hdnDoCode.Value, hdnPtNo.Value, qryAskTo.Value, Me.ViewState("items_cl"), hdnpatyp.Value, IIf(hdnpatyp.Value = "IP", hdnPtNo.Value, hdnvscslno.Value), "Proc", Me.ViewState("items_app")) = True Then
                         RunScript("ShowSuccess();", False)
                         RunScript("window.parent.$('#CallingPageDiv').dialog('close');", False)
                         RunScript(" window.parent.$('#btnShow').click();", False)
@@ -527,6 +530,7 @@ Partial Class NS_DischargeRequest
         Catch ex As Exception
             Dim objGenfun As New GenFunction
             objGenfun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            Return False
         End Try
         response = divId.ToString
         Return response

@@ -19,30 +19,31 @@ Partial Public Class NS_DischargeRequest
             reqFTP.KeepAlive = False
             response = DirectCast(reqFTP.GetResponse(), FtpWebResponse)
             response.Close()
+            Return True
 
         Catch ex As WebException
             Dim objGenFun As GenFunction
             Dim ftpResponse As FtpWebResponse = DirectCast(ex.Response, FtpWebResponse)
-            ftpResponse.Close()
-            If ftpResponse.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
+            If ftpResponse IsNot Nothing Then ftpResponse.Close()
+            If ftpResponse IsNot Nothing AndAlso ftpResponse.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
                 If InStr(ftpResponse.StatusDescription, "The system cannot find the path specified") > 0 Then
-                    If FolderCreate(patientfolder, userName, pass, ftpPath, patientfolder) Then
-                        If FolderCreate(folder_name, userName, pass, ftpPath, patientfolder) Then
+                    If folder_name <> patientfolder AndAlso FolderCreate(patientfolder, userName, pass, ftpPath, patientfolder) Then
+                        If FolderCreate(folder_name, userName, pass, ftpPath, folder_name) Then
                             Return True
                         End If
                     Else
-                        Return True
+                        Return False
                     End If
                 Else
                     Return True
                 End If
 
             End If
-            ftpResponse.Close()
+            If ftpResponse IsNot Nothing Then ftpResponse.Close()
             objGenFun = New GenFunction
             objGenFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " & Web.HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
-        Return True
+        Return False
     End Function
 
     Public Function MailSend() As Boolean
@@ -74,7 +75,7 @@ Partial Public Class NS_DischargeRequest
                 If dtGetMailIds.Rows.Count = 0 Then
                     sUserId = ""
                 Else
-                    sUserId = dtGetMailIds.Rows(0).Item("US_CODE")
+                    sUserId = IIf(IsDBNull(dtGetMailIds.Rows(0).Item("US_CODE")), "", dtGetMailIds.Rows(0).Item("US_CODE"))
                 End If
                 sApprSlno = divLbl_pId.InnerText
                 objEncBillSendEmailDetails.EmailTo = toMailId.Text
@@ -95,7 +96,7 @@ Partial Public Class NS_DischargeRequest
 
                 If result = True Then
 
-                    RunScript("ShowError('Error','saved');", False)
+                    RunScript("ShowSuccess();", False)
                     checkboxSendMail.Checked = False
                     ClearPopUpMail()
 
@@ -178,7 +179,7 @@ Partial Public Class NS_DischargeRequest
                     txtPreAppCodeg = CType(txtAppCode.FindControl("txtAppCode"), TextBox)
                     txtPreAppCodeg.Enabled = True
                     If ddlStatus.Enabled = True Then
-                        txtAppCodeg.Text = txtAppCodeg.Text
+                        txtAppCodeg.Text = txtAppCode.Text
 
                     End If
 

@@ -34,10 +34,10 @@ Partial Public Class NS_DischargeRequest
             ' The query string lookup ignores case, so "Slno" and "SlNo" read the same value.
             _Dt = objSvr.GetInsuranceDetailsByProcedureId(Request.QueryString("Slno").ToString, Request("Status"), "")
             hdnSlno.Value = Request.QueryString("SlNo")
-            ' PT_NO and DOC_NAME must not be null; converting DBNull to a string throws and stops
-            ' the rest of the load.
-            divLbl_pId.InnerText = _Dt.Rows(0)("PT_NO")
-            divLbl_PatientName.InnerText = _Dt.Rows(0)("PATIENTNAME")
+            ' PT_NO, PATIENTNAME and DOC_NAME are read through ToString, so a null shows as an empty
+            ' label and the rest of the load goes on.
+            divLbl_pId.InnerText = _Dt.Rows(0)("PT_NO").ToString()
+            divLbl_PatientName.InnerText = _Dt.Rows(0)("PATIENTNAME").ToString()
             If Not IsDBNull(_Dt.Rows(0)("INC_DESC")) Then
                 divLbl_InsComp.InnerText = _Dt.Rows(0)("INC_DESC")
             End If
@@ -63,7 +63,7 @@ Partial Public Class NS_DischargeRequest
             If Not IsDBNull(_Dt.Rows(0)("INS_DATE")) Then
                 divLbl_reqDate.InnerText = _Dt.Rows(0)("INS_DATE")
             End If
-            divLbl_DocName.InnerText = _Dt.Rows(0)("DOC_NAME")
+            divLbl_DocName.InnerText = _Dt.Rows(0)("DOC_NAME").ToString()
             If Not IsDBNull(_Dt.Rows(0)("INS_PRIORITY")) Then
                 If _Dt.Rows(0)("INS_PRIORITY") = "L" Then
                     divLbl_priority.InnerText = "Low"

@@ -43,6 +43,42 @@ Public Class DocumentTests
     End Sub
 
     <Fact>
+    Public Sub ClaimFormButtonStoresTheClaimFormWhenBothFilesAreChosen()
+        Dim objBrowser As New Site()
+        objBrowser.Open("101", "S", "P100")
+        Dim strClaim = Unique(".jpg"), arrClaim = Encoding.ASCII.GetBytes("JPEG " & strClaim), strOther = Unique(".pdf")
+        Dim strHtml = objBrowser.PostBack("btn_RepFileUpload", strFileField:="txt_RepFileUpload", strFileName:=strClaim, arrFile:=arrClaim,
+                                          arrMoreFiles:={("txt_fileupload", strOther, Encoding.ASCII.GetBytes("%PDF"))})
+        Assert.Equal(arrClaim, File.ReadAllBytes(Path.Combine(strFtpRoot, "P100", "ClaimForm", strClaim)))
+        Assert.Equal({"claimform_101.pdf", strClaim}, Site.ListedFiles(strHtml, "gridclaimfile_list"))
+        Assert.Empty(Directory.GetFiles(strFtpRoot, "*" & strOther, SearchOption.AllDirectories))
+    End Sub
+
+    <Theory>
+    <InlineData("ftp://127.0.0.1:2121/missing", "btn_RepFileUpload", "txt_RepFileUpload")>
+    <InlineData("ftp://127.0.0.1:2121/missing", "btn_upload", "txt_fileupload")>
+    <InlineData("ftp://127.0.0.1:1", "btn_upload", "txt_fileupload")>
+    Public Sub UploadToAStoreThatCannotTakeItFailsWithAMessage(ByVal strFtpPath As String, ByVal strButton As String, ByVal strField As String)
+        Db.Execute("UPDATE hospital SET hoc_ftp_imagepath = '" & strFtpPath & "'")
+        Dim objBrowser As New Site()
+        objBrowser.Open("101", "S", "P100")
+        Dim strName = Unique(".pdf")
+        Assert.Equal({"Warning: File could not be uploaded"}, Site.Messages(objBrowser.PostBack(strButton, strFileField:=strField, strFileName:=strName, arrFile:=Encoding.ASCII.GetBytes("%PDF"))))
+        Assert.Equal("{""d"":{""Flag"":""Failure""}}", objBrowser.CallMethod("UploadAttachFile", "{""data"":""QUJD"",""ptno"":""P100"",""filename"":""" & strName & """}"))
+        Assert.Empty(Directory.GetFiles(Path.Combine(Root, ".run", "ftp"), "*" & strName, SearchOption.AllDirectories))
+    End Sub
+
+    <Fact>
+    Public Sub FileAttachedForAPatientNumberWithASlashIsStoredInItsFolder()
+        Directory.CreateDirectory(Path.Combine(strFtpRoot, "P100", "2"))
+        Dim strName = Unique(".pdf"), arrBytes = Encoding.ASCII.GetBytes("%PDF episode " & strName)
+        Dim strPath = Site.Base & "/files/PatientDocs/P100/2/ProcedureRequestFiles/P100_2" & strName
+        Assert.Equal("{""d"":{""Flag"":""Success"",""Filename"":""P100_2" & strName & """,""Filepath"":""" & strPath & """}}",
+                     New Site().CallMethod("UploadAttachFile", "{""data"":""" & Convert.ToBase64String(arrBytes) & """,""ptno"":""P100/2"",""filename"":""" & strName & """}"))
+        Assert.Equal(arrBytes, Download(strPath))
+    End Sub
+
+    <Fact>
     Public Sub FileAttachedToAProcedureRowIsStoredAndLinkedFromTheRow()
         Dim objBrowser As New Site()
         objBrowser.Open("101", "S", "P100")

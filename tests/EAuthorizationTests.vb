@@ -42,6 +42,15 @@ Public Class EAuthorizationTests
     End Sub
 
     <Fact>
+    Public Sub CancellationThePostOfficeNeverAnsweredFails()
+        Db.Execute("UPDATE eclaim_settings SET paramvalue = 'http://127.0.0.1:1/ValidateTransactions.asmx' WHERE paramid = 'EAUTHLINK'")
+        Dim objBrowser As New Site()
+        objBrowser.Open("102", "Y", "P200")
+        Assert.Equal({"Warning: Failed to cancel."}, Site.Messages(objBrowser.PostBack("", strButton:="btnCancel")))
+        Assert.False(IsDBNull(Db.Value("SELECT vsc_eauthid FROM visit WHERE vsc_slno = 2001")))
+    End Sub
+
+    <Fact>
     Public Sub CancellationWithoutProceduresWarns()
         Dim objBrowser As New Site()
         objBrowser.Open("103", "S", "P200")

@@ -58,6 +58,26 @@ Public Class OpenRequestTests
     End Sub
 
     <Fact>
+    Public Sub RequestWhoseDoctorHasNoNameStillFillsTheHeaderGridAndFiles()
+        Db.Execute("ALTER TABLE doctor ALTER COLUMN doc_name DROP NOT NULL; UPDATE doctor SET doc_name = NULL WHERE do_code = 'D01'")
+        Dim objBrowser As New Site()
+        Dim strHtml = objBrowser.Open("101", "S", "P100")
+        Assert.Equal("", Site.Text(strHtml, "divLbl_DocName"))
+        Assert.Equal("High  /  OP", Site.Text(strHtml, "divLbl_priority"))
+        Assert.Equal(3, Site.ProcRows(strHtml).Count)
+        Assert.Equal({"referral_letter.pdf"}, Site.ListedFiles(objBrowser.PostBack("btnreload_opstatus", New Dictionary(Of String, String) From {{"hdn_opstatus", "S"}}), "grdfilelist"))
+    End Sub
+
+    <Fact>
+    Public Sub QueriesWithoutADateAreStillListed()
+        Db.Execute("ALTER TABLE query_log ALTER COLUMN iqc_date DROP NOT NULL; " &
+                   "INSERT INTO query_log (inc_slno, iqc_type, iqc_status, iqc_query, us_code, iqc_date) VALUES (101, 'R', 'I', 'Internal, undated', 'U01', NULL), (101, 'R', 'Q', 'External, undated', 'U01', NULL)")
+        Dim strHtml = New Site().Open("101", "Q", "P100")
+        Assert.Contains("Internal, undated</div>", strHtml)
+        Assert.Contains("External, undated</div>", strHtml)
+    End Sub
+
+    <Fact>
     Public Sub BilledMarkOnlyWhenOpenedFromTheApprovedList()
         Dim strHtml = New Site().Open("102", "Q", "P200")
         Assert.DoesNotContain("(Billed.)", strHtml)

@@ -12,6 +12,8 @@ Public Class PageResourceTests
         Assert.Contains("url = '../Insurance/InsPrintPreview.aspx?Mode=Q&Type=R&Slno=' + '101';", strHtml)
         Assert.Contains("var strPatientFilesUrl = '../Insurance/PatientFiles.aspx?Pt_No=' + 'P100' + '&IpNo=' + '", strHtml)
         Assert.Contains("var strStatus = 'S';", strHtml)
+        Dim strLinked = New Site().GetRaw(Site.PageUrl("101", "S", "P100") & "&DoCode=D01&AdmitDate=2026-12-01").Content.ReadAsStringAsync().Result
+        Assert.Contains("'&DoCode=' + 'D01' + '&AdmitDate=' + '2026-12-01'", strLinked)
         For Each strFunction In {"ShowError(title, text)", "ShowSuccess()", "setStatus()", "setDatePicker()", "setminimumDate()", "Confirm()", "Confirm_st()",
                                  "LoadQuery()", "validateMultiEmails()", "validateCC()", "MatchingNum()", "readURL(input)", "ShowAttachementDiv(id)"}
             Assert.Contains("function " & strFunction & " {", strHtml)

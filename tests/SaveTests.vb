@@ -19,7 +19,7 @@ Public Class SaveTests
         Dim objBrowser As New Site()
         objBrowser.Open("101", "S", "P100")
         Dim dicChanges = Approve(0, "AP-1", strExpiry)
-        For Each objChange In Approve(1, "AP-2", strExpiry)
+        For Each objChange In Approve(1, "AP-2", Date.Today.AddDays(40).ToString("dd/MM/yyyy"))
             dicChanges.Add(objChange.Key, objChange.Value)
         Next
         Assert.Equal({"Success"}, Site.Messages(objBrowser.PostBack("btSave", dicChanges)))
@@ -30,6 +30,7 @@ Public Class SaveTests
         Assert.Equal(Date.Today.AddDays(30), CDate(drFirst(2)))
         Assert.Equal("U01", CStr(drFirst(3)))
         Assert.Equal("", If(IsDBNull(drFirst(4)), "", CStr(drFirst(4))))
+        Assert.Equal(Date.Today.AddDays(40), CDate(Db.Value("SELECT prd_appexpdate FROM ins_procedure WHERE inc_slno = 101 AND pd_code = 'PD02'")))
         Dim lstRows = Site.ProcRows(objBrowser.Open("101", "S", "P100"))
         Assert.Contains("class=""aspNetDisabled""", lstRows(0))
         Assert.Contains("value=""AP-2""", lstRows(1))
@@ -57,6 +58,7 @@ Public Class SaveTests
     <InlineData("no expiry", "Warning: Please enter valid expiry date.")>
     <InlineData("bad expiry", "Warning: Invalid expiry date.")>
     <InlineData("past expiry", "Warning: Expiry date cannot be less than current date.")>
+    <InlineData("expiry before approval", "Warning:  Expiry date cannot be less than approval date.")>
     <InlineData("no query", "Warning: Please enter query")>
     <InlineData("nothing", "Warning: Please change the status to approved or rejected or add query.")>
     <InlineData("all with query", "Warning: Not able to add query for fully approved , please change status")>
@@ -68,7 +70,8 @@ Public Class SaveTests
             Case "code" : dicChanges = Approve(0, " ", strExpiry)
             Case "no expiry" : dicChanges = Approve(0, "AP-1", "")
             Case "bad expiry" : dicChanges = Approve(0, "AP-1", "31/02/2027")
-            Case "past expiry" : dicChanges = Approve(0, "AP-1", Date.Today.AddDays(-1).ToString("dd/MM/yyyy"))
+            Case "past expiry" : dicChanges = Approve(0, "AP-1", Date.Today.AddDays(-1).ToString("dd/MM/yyyy")) : dicChanges.Add("0:txtApprDate", Date.Today.AddDays(-2).ToString("dd/MM/yyyy"))
+            Case "expiry before approval" : dicChanges = Approve(1, "AP-1", strExpiry) : dicChanges.Add("1:txtApprDate", Date.Today.AddDays(31).ToString("dd/MM/yyyy"))
             Case "no query" : dicChanges = Approve(0, "AP-1", strExpiry) : dicChanges.Add("op_Status", "Q")
             Case "all with query" : dicChanges = AllApproved() : dicChanges.Add("op_Status", "Q") : dicChanges.Add("txtQuery", "Why?")
             Case Else : dicChanges = New Dictionary(Of String, String)
@@ -111,8 +114,11 @@ Public Class SaveTests
         Assert.Equal("PD01=Y,PD02=Y,PD03=Y", Marks())
     End Sub
 
-    <Fact>
-    Public Sub StatusChangeWithoutDecisionsAddsTheQueryToTheLog()
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub StatusChangeWithoutDecisionsAddsTheQueryToTheLog(ByVal blnNoProcedures As Boolean)
+        If blnNoProcedures Then Db.Execute("DELETE FROM ins_procedure WHERE inc_slno = 101")
         Dim objBrowser As New Site()
         objBrowser.Open("101", "S", "P100")
         Assert.Equal({"Success"}, Site.Messages(objBrowser.PostBack("btSave", New Dictionary(Of String, String) From {
@@ -141,5 +147,17 @@ Public Class SaveTests
                      dtQueue.Rows(0).ItemArray.Select(Function(v) If(IsDBNull(v), "", CStr(v))))
         Assert.Equal({"S", "", "", "", "", "", "0502220001", "ECG approved for John Mathew", "N", "P100"},
                      dtQueue.Rows(1).ItemArray.Select(Function(v) If(IsDBNull(v), "", CStr(v))))
+    End Sub
+
+    <Fact>
+    Public Sub SmsLeftEmptyIsQueuedWithTheDefaultMessageAndRemarks()
+        Dim objBrowser As New Site()
+        objBrowser.Open("101", "S", "P100")
+        Dim dicChanges = Approve(0, "AP-1", strExpiry)
+        dicChanges.Add("checkboxSendSMS", "on")
+        dicChanges.Add("hidtxtDocMob", "0502220001")
+        Assert.Equal({"Success"}, Site.Messages(objBrowser.PostBack("btSave", dicChanges)))
+        Assert.Equal({"Your insurance approval request has been Partially approved", "Approval Status"},
+                     Db.Rows("SELECT message, remarks FROM mail_sms_queue WHERE msq_type = 'S'").Rows(0).ItemArray.Select(Function(v) CStr(v)))
     End Sub
 End Class

@@ -42,11 +42,11 @@ Public Class Site
 
     ''' <summary>
     ''' Posts the last page back as its form: every field a browser would send with its value,
-    ''' then the changes, __EVENTTARGET = strTarget (or the submit button strButton), and a file.
+    ''' then the changes, __EVENTTARGET = strTarget (or the submit button strButton), and the files.
     ''' </summary>
     Public Function PostBack(ByVal strTarget As String, Optional ByVal dicChanges As Dictionary(Of String, String) = Nothing,
                              Optional ByVal strFileField As String = Nothing, Optional ByVal strFileName As String = "", Optional ByVal arrFile As Byte() = Nothing,
-                             Optional ByVal strButton As String = Nothing) As String
+                             Optional ByVal strButton As String = Nothing, Optional ByVal arrMoreFiles As (Field As String, Name As String, Data As Byte())() = Nothing) As String
         Dim dicFields = Fields(Html)
         If dicChanges IsNot Nothing Then
             For Each objChange In dicChanges
@@ -60,6 +60,9 @@ Public Class Site
             objForm.Add(Part(Encoding.UTF8.GetBytes(objField.Value), objField.Key, Nothing))
         Next
         If strFileField IsNot Nothing Then objForm.Add(Part(If(arrFile, New Byte() {}), strFileField, strFileName))
+        For Each objFile In If(arrMoreFiles, {})
+            objForm.Add(Part(objFile.Data, objFile.Field, objFile.Name))
+        Next
         Return Keep(objClient.PostAsync(Url, objForm).Result)
     End Function
 

@@ -240,7 +240,7 @@ Partial Public Class insurance_proceduredetailsviewtoapprove_aspx
         __w.Write("' + '&DoCode=' + '")
         __w.Write(Global.System.Web.HttpUtility.JavaScriptStringEncode(Request("DoCode")))
         __w.Write("' + '&AdmitDate=' + '")
-        __w.Write(Global.System.Web.HttpUtility.JavaScriptStringEncode(Request("DoCode")))
+        __w.Write(Global.System.Web.HttpUtility.JavaScriptStringEncode(Request("AdmitDate")))
         Me.WriteUTF8ResourceString(__w, 22986, 37399, True)
         __w.Write(Global.System.Web.HttpUtility.JavaScriptStringEncode(Request("Status")))
         Me.WriteUTF8ResourceString(__w, 60385, 8003, True)
