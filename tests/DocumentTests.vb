@@ -1,4 +1,4 @@
-''' <summary>Documents (issue 6): uploads to the FTP store, attachments of procedure rows, removal and the reload buttons.</summary>
+''' <summary>Documents: uploads to the FTP store, attachments of procedure rows, removal and the reload buttons.</summary>
 Public Class DocumentTests
     Private Shared ReadOnly strFtpRoot As String = Path.Combine(Root, ".run", "ftp", "PatientDocs")
 

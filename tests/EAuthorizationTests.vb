@@ -1,4 +1,4 @@
-''' <summary>E-authorization (issue 7): cancellation with the e-claim post office and its answers.</summary>
+''' <summary>E-authorization: cancellation with the e-claim post office and its answers.</summary>
 Public Class EAuthorizationTests
     Private Const strVisit As String = "{""paramData"":{""visitNo"":""2001"",""ptno"":""P200"",""doCode"":""D02""}}"
 

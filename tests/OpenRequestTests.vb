@@ -1,4 +1,4 @@
-''' <summary>Opening a procedure request (issues 2 and 3): the header, the grid, the files, the query log and the switches.</summary>
+''' <summary>Opening a procedure request: the header, the grid, the files, the query log and the switches.</summary>
 Public Class OpenRequestTests
     Public Sub New()
         Db.Reset()

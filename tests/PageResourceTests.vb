@@ -1,4 +1,4 @@
-''' <summary>The page's string resource (issue 4): the static markup and script around the controls.</summary>
+''' <summary>The page's string resource: the static markup and script around the controls.</summary>
 Public Class PageResourceTests
     Public Sub New()
         Db.Reset()

@@ -1,4 +1,4 @@
-''' <summary>Saving the coordinator's decision (issue 5): approvals, rejections, queries and the mail/SMS queue.</summary>
+''' <summary>Saving the coordinator's decision: approvals, rejections, queries and the mail/SMS queue.</summary>
 Public Class SaveTests
     Private Shared ReadOnly strExpiry As String = Date.Today.AddDays(30).ToString("dd/MM/yyyy")
 
