@@ -53,7 +53,6 @@ Partial Class NS_DischargeRequest
             End If
             Return True
         Catch e As WebException
-            Dim response As FtpWebResponse = DirectCast(e.Response, FtpWebResponse)
             Dim objGen As New GenFunction()
             objGen.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & e.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, e, "", "")
             ' Only a WebException is logged here; it is rethrown so the caller still sees the
@@ -65,16 +64,13 @@ Partial Class NS_DischargeRequest
     <WebMethod()>
     Public Shared Function LoadResponse(paramData As Dictionary(Of String, String)) As String
         Dim objDischarge As New CeedBLL()
-        Dim dtSettings As New DataTable()
         Dim code As String
-        Dim obj As New GenFunction()
-        Dim settings As New HospitalSettingsDto()
         Try
             Dim packageCode As String = ""
             Dim Pt_no As String = ""
             Dim DoCode As String = ""
             ' Row numbering starts at 1 and rises by one per returned row.
-            Dim res As Integer = CInt("1")
+            Dim res As Integer = 1
             packageCode = paramData("visitNo").Trim()
             Pt_no = paramData("ptno").Trim()
             DoCode = paramData("doCode").Trim()

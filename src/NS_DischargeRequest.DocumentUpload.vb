@@ -123,9 +123,6 @@ Partial Public Class NS_DischargeRequest
     Public Function uploadfile(ByVal Flag As String) As Boolean
         Dim sFileName As String
         ViewState("Ftypes") = ".pdf"
-        Dim objDb As ClassDbFunctions
-        Dim objPhyFile As New PhyFileBLL()
-        Dim dtFiles As New DataTable()
         Dim strFolderName As String
         Dim arrPatient As String()
         Dim strRootFolder As String
@@ -137,7 +134,6 @@ Partial Public Class NS_DischargeRequest
         Dim strClaimName As String
         Dim qryClaimTypes As IEnumerable(Of String)
         Dim arrClaimTypes As String()
-        Dim strClaimDocs, strViewFile As String
         Dim objGen As GenFunction
 
         arrPatient = strPatient.Split("/"c)
@@ -160,7 +156,6 @@ Partial Public Class NS_DischargeRequest
         ElseIf Flag = "CF" Then
             ViewState("ClaimDocs") = strFolderName
         End If
-        objDb = New ClassDbFunctions()
         Try
             If Flag = "PD" AndAlso txt_fileupload.HasFile Then
                 If txt_fileupload.HasFile Then
@@ -205,8 +200,6 @@ Partial Public Class NS_DischargeRequest
                     RunScript("ShowError('Warning','Uploaded file type is not allowed');", False)
                     Return False
                 End If
-                strClaimDocs = ViewState("ClaimDocs").ToString()
-                strViewFile = ViewState("filename").ToString()
                 If Not IsDBNull(ViewState("filename")) Then
                     If FileUpload(hidFolderName.Value, CStr(ViewState("filename")), strTempPath, strFolderName, strRootFolder & arrPatient(0).Trim() & "/", strRootFolder) Then
                         RunScript("ShowError('Warning','File uploaded.');", False)
@@ -232,18 +225,12 @@ Partial Public Class NS_DischargeRequest
     End Function
 
     Private Function FileUpload(ByVal foldertype As String, ByVal FileName As String, ByVal sFilePath As String, ByVal folderName As String, ByVal patientfolder As String, ByVal rootfolder As String) As Boolean
-        Dim objDb As ClassDbFunctions
         Dim objInsurance As New InsuranceBLL()
-        Dim objInsDto As New InsuranceDto()
-        objDb = New ClassDbFunctions()
-        Dim strPatient As String = divLbl_pId.InnerText
-        Dim arrPatient As String()
         Dim objHospSettings As HospitalSettingsDto
-        Dim dtSms As DataTable
         Dim objSettings As SettingsBLL
         Dim intDot As Integer
         Dim arrFile As String()
-        Dim strFile, strNewName As String
+        Dim strFile As String
         Dim dtWebLink As DataTable
         Dim strWebPath As String
         Dim bytFile As Byte()
@@ -259,19 +246,13 @@ Partial Public Class NS_DischargeRequest
         Dim drClaim As DataRow
         Dim dtClaim, dtClaimMerge As DataTable
         Dim intClaimRow As Integer
-        Dim strClaimSlNo As String
         Dim objFtpGen As GenFunction
-        Dim ftpErrResponse As FtpWebResponse
         Dim objGen As GenFunction
 
-        arrPatient = strPatient.Split("/"c)
         Try
             objSettings = New SettingsBLL()
-            objHospSettings = New HospitalSettingsDto()
             objHospSettings = objSettings.GetHospitalSettings()
             arrFile = New String(2) {}
-            dtSms = New DataTable()
-            dtSms = objInsurance.BulkSms()
             If FolderCreate(folderName, objHospSettings.FtpUserName, objHospSettings.FtpPassword, objHospSettings.FtpImagePath, patientfolder) Then
                 intDot = FileName.LastIndexOf(".")
                 If intDot > 0 Then
@@ -302,7 +283,6 @@ Partial Public Class NS_DischargeRequest
                     ViewState("Weburl") = lblClaim.Value
                     ImgClaim.Visible = True
                 End If
-                strNewName = strFile
                 dtWebLink = objInsurance.Getweblink()
                 Try
                     ftpRequest = CType(WebRequest.Create(objHospSettings.FtpImagePath.Trim() & "/" & folderName & "/" & strFile), FtpWebRequest)
@@ -351,7 +331,7 @@ Partial Public Class NS_DischargeRequest
                         dtFiltered = _Dt.DefaultView.ToTable()
                         If dtFiltered.Rows.Count > 0 Then
                             For intRow = 0 To dtFiltered.Rows.Count - 1
-                                strSlNo = CStr(Val(intRow) + 1)
+                                strSlNo = CStr(intRow + 1)
                                 drNew = dtApp.NewRow()
                                 drNew("SlNo") = strSlNo
                                 drNew("apprfile") = dtFiltered.Rows(intRow)("apprfilepath").ToString()
@@ -417,7 +397,6 @@ Partial Public Class NS_DischargeRequest
                         ImgClaim.Visible = True
                         dtClaim = New DataTable()
                         dtClaimMerge = New DataTable()
-                        strClaimSlNo = ""
                         intClaimRow = 0
                         dtClaim.Columns.Add("SlNo")
                         dtClaim.Columns.Add("sfpath")
@@ -445,7 +424,6 @@ Partial Public Class NS_DischargeRequest
                         ImgClaim.Visible = True
                     End If
                 Catch wex As WebException
-                    ftpErrResponse = CType(wex.Response, FtpWebResponse)
                     objFtpGen = New GenFunction()
                     objFtpGen.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & wex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, wex, "", "")
                     Throw

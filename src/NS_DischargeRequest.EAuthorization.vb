@@ -21,31 +21,16 @@ Partial Class NS_DischargeRequest
     Private Function eAuthorization(ByVal VisitNo As String, pt_no As String, ByVal DoCode As String) As Boolean
 
         Dim blnEauth As Boolean = False
-        Dim strDHALink As String = "", strDHALoginName As String = "", strDHALoginPassword As String = "", strErrorMessage As String = ""
-        Dim objHospSettings As New HospitalSettingsDto
-        Dim objSettingsBll As New SettingsBLL
+        Dim strDHALoginName As String = "", strDHALoginPassword As String = ""
         Dim dtEclaimSettings As New DataTable
         Dim objEclaimSettingsBLL As New SettingsBLL
         Dim objInsuranceBLL As New InsuranceBLL
-        Dim strDHAFlag As String
-        Dim strRawXml As String, strSenderID As String, strPhSenderID As String, strRcvID As String, strDispositionFlag As String
-        Dim strHospTransID As String, strProf_id As String, strReceiverID As String, strEauthLink As String = ""
+        Dim strRawXml As String, strDispositionFlag As String
+        Dim strEauthLink As String = ""
         Dim strErrorText As String = ""
-        blnEauth = False
-        strSenderID = ""
-        strPhSenderID = ""
-        strReceiverID = ""
-        strDHALink = ""
-        strDHALoginName = ""
-        strDHALoginPassword = ""
         strRawXml = ""
-        strDHAFlag = ""
         strDispositionFlag = ""
         Dim objhosp As New HospitalDto
-        Dim objHospBll As New HospitalBLL
-        Dim strHospCode As String = ""
-        Dim strRecTranId As String = ""
-        strhosptransId = ""
         Dim objCeedBLL As New CeedBLL
         Dim strAuthId As String = ""
         Dim strXMLFileName As String = ""
@@ -56,25 +41,18 @@ Partial Class NS_DischargeRequest
         Dim objweb As New GenFunction
         Dim objOpBLL As New OpConsultBLL
 
-        Dim intreturn As Integer = -1
         Dim objInvBLL As New InvestigationBLL
         Dim arrCeedDto As List(Of CeedDto) = New List(Of CeedDto)
-
-        Dim strSubHead As String = "0"
 
         objEauthorizationDto = objInsuranceBLL.EauthFlag(Session("hoCode"), hdn_incode.Value, hdn_tpacode.Value)
         If objEauthorizationDto.ClinicFlag = "Y" _
             And IIf(hdn_incode.Value = "", "Y", objEauthorizationDto.InsuranceFlag) = "Y" _
             And IIf(hdn_tpacode.Value = "", "Y", objEauthorizationDto.TPAFlag) = "Y" Then
 
-            objHospSettings = objSettingsBll.GetHospitalSettings()
-
             dtEclaimSettings = objEclaimSettingsBLL.GetEClaimSettings()
             'Get HOspital Settings Details 
             For i As Integer = 0 To dtEclaimSettings.Rows.Count - 1
                 Select Case dtEclaimSettings.Rows(i)("PARAMID")
-                    Case "DHALINK"
-                        strDHALink = dtEclaimSettings.Rows(i)("PARAMVALUE")
                     Case "DHALOGINNAME"
                         strDHALoginName = dtEclaimSettings.Rows(i)("PARAMVALUE")
                     Case "DHALOGINPASSWORD"
@@ -110,19 +88,14 @@ Partial Class NS_DischargeRequest
                     fileArray(intCo) = DirectCast(grdProcDetls.Rows(intCo).FindControl("hdn_procfilename"), HtmlInputHidden).Value
                 Next
             End If
-            Dim BlnDelexistingfile As Boolean = False
-            If op_Status.Value = "N" Then
-                BlnDelexistingfile = True
-            End If
             strRawXml = objCeedBLL.Generate_eAuthorization(pt_no, VisitNo, hdndoc.Value, arrCeedDto, objOCDtoNew, objhosp, False, strDispositionFlag, strAuthId, strXMLFileName, strfolder, fileArray, Nothing, "", False)
             objOCDtoNew.eAuthID = strAuthId
 
-            Dim intErrFlag As Integer = 0
             Dim procstatus As String = ""
             Dim ErrorMsg As Byte() = Nothing
             Dim rawXmlBytes As Byte() = System.Text.Encoding.ASCII.GetBytes(strRawXml)
             Dim transService = New eAuthorization.ValidateTransactionsSoapClient("ValidateTransactionsSoap1", strEauthLink)
-            intreturn = transService.UploadTransaction(strDHALoginName, strDHALoginPassword, rawXmlBytes, strPriorID, procstatus, ErrorMsg)
+            transService.UploadTransaction(strDHALoginName, strDHALoginPassword, rawXmlBytes, strPriorID, procstatus, ErrorMsg)
 
             strfilepath = String.Concat((Server.MapPath("..")), "\XML\")
             If Not IsNothing(ErrorMsg) Then
@@ -175,7 +148,6 @@ Partial Class NS_DischargeRequest
             Dim strfilepath As String = ""
             Dim objSettingsBll As New SettingsBLL
             Dim dt_ceedSet As New DataTable
-            Dim strDHALink As String = ""
             Dim strDHALoginName As String = "", strDHALoginPassword As String = "", strEauthLink As String = ""
             btnCeed.Style.Add("display", "none")
             If grdProcDetls.Rows.Count = 0 Then
@@ -185,8 +157,6 @@ Partial Class NS_DischargeRequest
             dt_ceedSet = objSettingsBll.GetEClaimSettings()
             For i As Integer = 0 To dt_ceedSet.Rows.Count - 1
                 Select Case dt_ceedSet.Rows(i)("PARAMID")
-                    Case "DHALINK"
-                        strDHALink = dt_ceedSet.Rows(i)("PARAMVALUE")
                     Case "DHALOGINNAME"
                         strDHALoginName = dt_ceedSet.Rows(i)("PARAMVALUE")
                     Case "DHALOGINPASSWORD"
@@ -241,13 +211,12 @@ Partial Class NS_DischargeRequest
             Dim strRawXml As String = objCeedBLL.Generate_eAuthorization(pt_no, VisitNo, hdndoc.Value, arrCeedDto, objOpDtonew, objhosp, False, strDispositionFlag, strAuthId, strXMLFileName, strfolder, fileArrayFilecode, fileArray, txtRemarks.Value, True)
             objOpDtonew.eAuthID = strAuthId
             Dim procStatus As String = ""
-            Dim intreturn As Integer = -1
             Dim strErrorText As String = ""
             Try
                 Dim ErrorMsg As Byte() = Nothing
                 Dim rawXmlBytes As Byte() = System.Text.Encoding.ASCII.GetBytes(strRawXml)
                 Dim transService = New eAuthorization.ValidateTransactionsSoapClient("ValidateTransactionsSoap1", strEauthLink)
-                intreturn = transService.UploadTransaction(strDHALoginName, strDHALoginPassword, rawXmlBytes, strPriorID, procStatus, ErrorMsg)
+                transService.UploadTransaction(strDHALoginName, strDHALoginPassword, rawXmlBytes, strPriorID, procStatus, ErrorMsg)
                 strfilepath = String.Concat((Server.MapPath("..")), "\XML\")
                 If Not IsNothing(ErrorMsg) Then
 
@@ -327,14 +296,10 @@ Partial Class NS_DischargeRequest
 
             'Ftp call------------
             Dim objSettingsBll As New SettingsBLL
-            Dim obj_reDto As New EclaimResubmissionDto
-            Dim obj_reBLL As New EclaimResubmissionBLL
             Dim strFtpPath As String = ""
             Dim objHospDto As New HospitalSettingsDto
             objHospDto = objSettingsBll.GetHospitalSettings()
             strFtpPath = objHospDto.FtpImagePath
-            Dim strUsername As String = objHospDto.FtpUserName
-            Dim strPassword As String = objHospDto.FtpPassword
             filename = Path.GetFileName(filename)
             sFilename = ptno.Replace("/", "_") & filename
             If Not IsPatientFolderName(ptno) OrElse Not Path.GetFullPath(tempath & sFilename).StartsWith(Path.GetFullPath(tempath), StringComparison.OrdinalIgnoreCase) Then

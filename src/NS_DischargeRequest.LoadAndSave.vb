@@ -69,7 +69,6 @@ Partial Class NS_DischargeRequest
         Try
             Dim SendMailsSmsData As New SendMailsSmsDetails
             Dim insure As New InsuranceBLL
-            Dim insureinfo As New InsurancePreRequestMasterDto
             Dim AST_list As New ArrayList
             Dim statusAry As New ArrayList
             Dim Qty_List As New ArrayList
@@ -498,7 +497,6 @@ Partial Class NS_DischargeRequest
             Dim Insuranrec As New InsuranceBLL
             Dim status As Boolean
             Dim iserrcnt As Integer = 0
-            Dim genfun As New GenFunction
 
             If divId = "A" Then
                 If flag = "2" Then

@@ -23,14 +23,11 @@ Partial Public Class NS_DischargeRequest
     Private Sub LoadPageContent()
         Try
             Dim objSvr As New InsuranceBLL
-            Dim docCode As String
             Dim genCode As String
             Dim genslno As String = ""
-            Dim uchslno As String
             Dim ipSlno As String
             ImgClaim.Visible = False
             ImageFile.Visible = False
-            Dim genfunc As New GenFunction
             ' The query string lookup ignores case, so "Slno" and "SlNo" read the same value.
             _Dt = objSvr.GetInsuranceDetailsByProcedureId(Request.QueryString("Slno").ToString, Request("Status"), "")
             hdnSlno.Value = Request.QueryString("SlNo")
@@ -82,14 +79,11 @@ Partial Public Class NS_DischargeRequest
                 hdnpatyp.Value = _Dt.Rows(0)("ipop")
             End If
             If Not IsDBNull(_Dt.Rows(0)("DO_CODE")) Then
-                docCode = _Dt.Rows(0)("DO_CODE")
                 hdndoc.Value = _Dt.Rows(0)("DO_CODE")
 
             End If
 
             If Not IsDBNull(_Dt.Rows(0)("VSC_SLNO")) Then
-                uchslno = _Dt.Rows(0)("VSC_SLNO")
-
                 hdnvscslno.Value = _Dt.Rows(0)("VSC_SLNO")
             End If
             If Not IsDBNull(_Dt.Rows(0)("VSCSLNO")) Then
@@ -167,12 +161,11 @@ Partial Public Class NS_DischargeRequest
                 ' The header link uses row 0's sfilepath from the request data, not the first
                 ' claim file row.
                 _a_claim.HRef = uwebUrl & "/" & patientFoldername & hdnPtNo.Value & "/" & hidFolderName.Value.Trim() & "/" & _Dt.Rows(0)("sfilepath")
-                Dim pos As Integer
                 slNo = ""
 
                 For i = 0 To dtFl.Rows.Count - 1
                     ' SlNo is 1-based, so the first file shows as 1.
-                    slNo = Val(i) + 1
+                    slNo = i + 1
                     dtRow = dtCl.NewRow
                     dtRow("SlNo") = slNo
                     dtRow("sfpath") = dtFl.Rows(i)("sfilepath").ToString()
@@ -183,10 +176,6 @@ Partial Public Class NS_DischargeRequest
                     dtCl.Rows.Add(dtRow)
 
                 Next
-                pos = _Dt.Rows(0)("sfilepath").ToString.LastIndexOf("/") + 1
-
-                Dim imageName As Integer
-                imageName = _Dt.Rows(0)("sfilepath").ToString.Length - (_Dt.Rows(0)("sfilepath").ToString.LastIndexOf("/") + 1)
                 Dim fname As String
                 fname = _Dt.Rows(0)("sfilepath").ToString
                 ViewState("Weburl") = fname
@@ -222,10 +211,6 @@ Partial Public Class NS_DischargeRequest
                 Else
                     patientFoldername = patientFoldername & "/"
                 End If
-                Dim fpath As String = ""
-                Dim slNoi As String = ""
-                Dim cn As Integer = 0
-                Dim sq As Integer = 0
                 Dim slNopath As String = ""
                 Dim inChk As Boolean = False
                 hdnPreReqStatus.Value = IIf(IsNothing(Request.QueryString("Status")), "", Request.QueryString("Status"))
@@ -255,7 +240,7 @@ Partial Public Class NS_DischargeRequest
                 If dtOA2.Rows.Count > 0 Then
                     For x = 0 To dtOA2.Rows.Count - 1
                         ' Approval file numbering restarts at 1 for the filtered rows.
-                        slNopath = Val(x) + 1
+                        slNopath = x + 1
                         dtRow = dt.NewRow
                         dtRow("SlNo") = slNopath
                         dtRow("apprfile") = dtOA2.Rows(x)("apprfilepath").ToString()
@@ -287,7 +272,7 @@ Partial Public Class NS_DischargeRequest
                 If Me.ViewState("Weburlreplcd") <> Nothing Or Me.ViewState("Weburlreplcd") <> "" Then
                     x = grdfilelist.Rows.Count - 1
                     dtRow = dt.NewRow
-                    dtRow("SlNo") = Val(x) + 1
+                    dtRow("SlNo") = x + 1
                     dtRow("apprfile") = CType(grdfilelist.Rows(x).FindControl("txtfilename"), System.Web.UI.HtmlControls.HtmlInputText).Value
                     dtRow("apprfilepath") = CType(grdfilelist.Rows(x).FindControl("hidfilepath"), System.Web.UI.HtmlControls.HtmlInputHidden).Value
                     dtRow("IQC_SLNO") = CType(grdfilelist.Rows(x).FindControl("hidIqcSlno"), System.Web.UI.HtmlControls.HtmlInputHidden).Value
@@ -303,7 +288,7 @@ Partial Public Class NS_DischargeRequest
                 If Me.ViewState("Weburl") <> Nothing Or Me.ViewState("Weburl") <> "" Then
                     x = gridclaimfile_list.Rows.Count - 1
                     dtRow = dtCl.NewRow
-                    dtRow("SlNo") = Val(x) + 1
+                    dtRow("SlNo") = x + 1
                     dtRow("sfpath") = CType(gridclaimfile_list.Rows(x).FindControl("txt_cl_filename"), System.Web.UI.HtmlControls.HtmlInputText).Value
                     dtRow("sfilepath") = CType(gridclaimfile_list.Rows(x).FindControl("hid_cl_filepath"), System.Web.UI.HtmlControls.HtmlInputHidden).Value
                     dtRow("IQC_SLNO") = CType(gridclaimfile_list.Rows(x).FindControl("hidIqcSlno_cl"), System.Web.UI.HtmlControls.HtmlInputHidden).Value
@@ -331,9 +316,6 @@ Partial Public Class NS_DischargeRequest
             End If
             grdProcDetls.DataSource = _dtGrid
             grdProcDetls.DataBind()
-            Dim AppFlag As Boolean
-            AppFlag = False
-
             For x = 0 To grdProcDetls.Rows.Count - 1
                 CType(grdProcDetls.Rows(x).FindControl("btn_addFile"), HtmlImage).Visible = True
                 ' Under e-authorisation, rows get no add-file button.
@@ -349,7 +331,6 @@ Partial Public Class NS_DischargeRequest
                     ' be edited, and its date comes from ins_APPDATE.
                     If _dtGrid.Rows(x)("INS_MARK").ToString = "Y" Then
                         Me.ViewState("ApprRejectFlag") = "Y"
-                        AppFlag = True
                         DirectCast(grdProcDetls.Rows(x).FindControl("ddlStatus"), System.Web.UI.WebControls.DropDownList).SelectedValue = "Approve"
                         CType(grdProcDetls.Rows(x).FindControl("btn_addFile"), HtmlImage).Visible = False
                         DirectCast(grdProcDetls.Rows(x).FindControl("ddlStatus"), System.Web.UI.WebControls.DropDownList).Enabled = False
@@ -383,7 +364,6 @@ Partial Public Class NS_DischargeRequest
                     ' expiry date.
                     If _dtGrid.Rows(x)("INS_MARK").ToString = "R" Then
                         Me.ViewState("ApprRejectFlag") = "Y"
-                        AppFlag = True
                         DirectCast(grdProcDetls.Rows(x).FindControl("ddlStatus"), System.Web.UI.WebControls.DropDownList).SelectedValue = "Reject"
                         DirectCast(grdProcDetls.Rows(x).FindControl("txtExDate"), System.Web.UI.WebControls.TextBox).Text = ""
                         DirectCast(grdProcDetls.Rows(x).FindControl("txtApprDate"), System.Web.UI.WebControls.TextBox).Text = _dtGrid.Rows(x)("ins_APPDATE").ToString

@@ -185,11 +185,9 @@ Partial Public Class NS_DischargeRequest
 
                 Next
             Else
-                Dim ddlName1 As DropDownList = CType(grdProcDetls.Rows(0).Cells(8).FindControl("ddlstatus"), DropDownList)
                 Dim txtAppCode1 As TextBox = CType(grdProcDetls.Rows(0).Cells(9).FindControl("txtAppCode"), TextBox)
                 If txtAppCode1.Text <> "" Or txtAppCode1.Text <> Nothing Then
 
-                    Dim SelectDMS As Integer = ddlName1.SelectedIndex
                     For i As Integer = 1 To grdProcDetls.Rows.Count - 1
                         Dim ddlName As DropDownList = CType(grdProcDetls.Rows(i).Cells(8).FindControl("ddlstatus"), DropDownList)
                         Dim txtAppCodeRow As TextBox = CType(grdProcDetls.Rows(i).Cells(9).FindControl("txtAppCode"), TextBox)
@@ -246,7 +244,6 @@ Partial Public Class NS_DischargeRequest
     Private Sub LoadPatFiles()
         Dim _dtFolder As DataTable = New DataTable()
         Dim _objFolder As PhyFileBLL
-        Dim _FileDets As StringBuilder = New StringBuilder()
 
         _objFolder = New PhyFileBLL()
         _dtFolder = _objFolder.GetPhyFileCategory("Y", Request("PT_NO"), 0, True, False, "")
@@ -271,9 +268,7 @@ Partial Public Class NS_DischargeRequest
     Protected Sub btngrdreload_cl_ServerClick(sender As Object, e As EventArgs) Handles btngrdreload_cl.ServerClick
 
         Dim dt As New Datatable()
-        Dim _FilePath As String
-        Dim slno As Integer = 1, txtnameid As String = "", itemnm, items As String, arryitem() As String, txtfnm_idquery, txtfpath_idquery As String, arrycnt As Integer, temparr() As String, cnt As Integer, nm As String, sDatas As String, objInsuranceBll As InsuranceBLL
-        Dim weburl As String, strURL As String, fullFolderName, patientfolder As String, withoutwebsiteURL, websiteURL, lastFolderName, TempPath As String, arry() As String
+        Dim slno As Integer = 1, itemnm, items As String, arryitem() As String, arrycnt As Integer, cnt As Integer, objInsuranceBll As InsuranceBLL
         cnt = 0
 
         dt.Columns.Add("SlNo")
@@ -285,7 +280,7 @@ Partial Public Class NS_DischargeRequest
         For cnt = 0 To gridclaimfile_list.Rows.Count - 1
             If CType(gridclaimfile_list.Rows(cnt).FindControl("hidIqcSlno_cl"), HtmlInputHidden).Value <> "" Then
                 Dim dr As DataRow = dt.NewRow()
-                dr("SlNo") = Val(slno)
+                dr("SlNo") = slno
                 dr("sfpath") = CType(gridclaimfile_list.Rows(cnt).FindControl("txt_cl_filename"), HtmlInputText).Value
                 dr("sfilepath") = CType(gridclaimfile_list.Rows(cnt).FindControl("hid_cl_filepath"), HtmlInputHidden).Value
                 dr("IQC_SLNO") = CType(gridclaimfile_list.Rows(cnt).FindControl("hidIqcSlno_cl"), HtmlInputHidden).Value
@@ -305,33 +300,14 @@ Partial Public Class NS_DischargeRequest
             ImageFile.Style("display") = "none"
             hdnCheckFileUploaded1.Value = ""
         End If
-        weburl = ""
-        strURL = divLbl_pId.InnerText
-        arry = strURL.Split("/")
         objInsuranceBll = New InsuranceBLL()
         Dim dtWebVal As DataTable
         dtWebVal = objInsuranceBll.Getweblink()
         If IsDBNull(dtWebVal.Rows(0).Item(0)) Then
             Throw New Exception("Field HOC_WEB_IMAGEPATH in hospital table is empty")
-        Else
-            websiteURL = dtWebVal.Rows(0).Item(0).ToString()
         End If
 
         hidFolderName.Value = "Claimform"
-        patientfolder = ConfigurationManager.AppSettings("PatientFileFolder")
-        If IsNothing(patientfolder) Then
-            patientfolder = "PatientDocs/"
-
-        ElseIf String.IsNullOrEmpty(patientfolder) Then
-            patientfolder = ""
-
-
-        Else
-            patientfolder = patientfolder & "/"
-
-        End If
-        weburl = patientfolder & "" & arry(0).Trim() & "/" & hidFolderName.Value.Trim() & "/"
-
 
         itemnm = ""
         items = Me.ViewState("items_cl")
@@ -353,9 +329,7 @@ Partial Public Class NS_DischargeRequest
 
     Protected Sub btngrdreload_ServerClick(sender As Object, e As EventArgs) Handles btngrdreload.ServerClick
         Dim dt As New Datatable()
-        Dim _FilePath As String
-        Dim slno As Integer = 1, txtnameid As String = "", itemnm, items As String, arryitem() As String, txtfnm_idquery, txtfpath_idquery As String, arrycnt As Integer, temparr() As String, cnt As Integer, nm As String, sDatas As String, objInsuranceBll As InsuranceBLL
-        Dim weburl As String, strURL As String, fullFolderName, patientfolder As String, withoutwebsiteURL, websiteURL, lastFolderName, TempPath As String, arry() As String
+        Dim slno As Integer = 1, itemnm, items As String, arryitem() As String, arrycnt As Integer, cnt As Integer, objInsuranceBll As InsuranceBLL
         cnt = 0
 
         dt.Columns.Add("SlNo")
@@ -367,7 +341,7 @@ Partial Public Class NS_DischargeRequest
         For cnt = 0 To grdfilelist.Rows.Count - 1
             If CType(grdfilelist.Rows(cnt).FindControl("hidIqcSlno"), HtmlInputHidden).Value <> "" Then
                 Dim dr As DataRow = dt.NewRow()
-                dr("SlNo") = Val(slno)
+                dr("SlNo") = slno
                 dr("apprfile") = CType(grdfilelist.Rows(cnt).FindControl("txtfilename"), HtmlInputText).Value
                 dr("apprfilepath") = CType(grdfilelist.Rows(cnt).FindControl("hidfilepath"), HtmlInputHidden).Value
                 dr("IQC_SLNO") = CType(grdfilelist.Rows(cnt).FindControl("hidIqcSlno"), HtmlInputHidden).Value
@@ -388,33 +362,14 @@ Partial Public Class NS_DischargeRequest
             ImgClaim.Style("display") = "none"
             hdnCheckFileUploaded2.Value = ""
         End If
-        weburl = ""
-        strURL = divLbl_pId.InnerText
-        arry = strURL.Split("/")
         objInsuranceBll = New InsuranceBLL()
         Dim dtWebVal As DataTable
         dtWebVal = objInsuranceBll.Getweblink()
         If IsDBNull(dtWebVal.Rows(0).Item(0)) Then
             Throw New Exception("Field HOC_WEB_IMAGEPATH in hospital table is empty")
-        Else
-            websiteURL = dtWebVal.Rows(0).Item(0).ToString()
         End If
 
         hidFolderName.Value = "ProcedureRequest"
-        patientfolder = ConfigurationManager.AppSettings("PatientFileFolder")
-        If IsNothing(patientfolder) Then
-            patientfolder = "PatientDocs/"
-
-        ElseIf String.IsNullOrEmpty(patientfolder) Then
-            patientfolder = ""
-
-
-        Else
-            patientfolder = patientfolder & "/"
-
-        End If
-        weburl = patientfolder & "" & arry(0).Trim() & "/" & hidFolderName.Value.Trim() & "/"
-
 
         itemnm = ""
         items = Me.ViewState("items_app")

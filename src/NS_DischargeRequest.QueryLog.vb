@@ -60,8 +60,6 @@ Partial Public Class NS_DischargeRequest
             Dim sText As String
             Dim l As Integer = 0
             Dim dt1 As Object
-            Dim sType As String = ""
-            Dim sQryID As String = ""
             If Not IsNothing(dt) AndAlso dt.Rows.Count > 0 Then
                 sText = "<table id='tblIssItem' class='mdl_rigt_cntnt_table CommonTable' style='width:100%;height:auto;colour:black; border:none;padding:7px;'>"
                 ' dt1 holds the QDATE of the last date header written, and it is shared by
@@ -164,7 +162,6 @@ Partial Public Class NS_DischargeRequest
                                     Next
                                 End If
                             End If
-                            sType = dt.Rows(i).Item("TYPE")
                             sText += "</div>"
                             sText += "</td>"
                             sText += "</tr>"
@@ -189,13 +186,9 @@ Partial Public Class NS_DischargeRequest
                         ' The last row supplies txtQuery whatever its TYPE. qryAskTo keeps its
                         ' previous value when IQC_QUERYASKTO is null.
                         If i = dt.Rows.Count - 1 Then
-                            If IsDBNull(dt.Rows(i).Item("QUERY")) Then
-                                txtQuery.Value = IIf(IsDBNull(dt.Rows(i).Item("QUERY")), "", dt.Rows(i).Item("QUERY"))
-                            Else
-                                txtQuery.Value = IIf(IsDBNull(dt.Rows(i).Item("QUERY")), "", dt.Rows(i).Item("QUERY"))
-                            End If
+                            txtQuery.Value = IIf(IsDBNull(dt.Rows(i).Item("QUERY")), "", dt.Rows(i).Item("QUERY"))
                             If Not IsDBNull(dt.Rows(i).Item("IQC_QUERYASKTO")) Then
-                                qryAskTo.Value = IIf(IsDBNull(dt.Rows(i).Item("IQC_QUERYASKTO")), "", dt.Rows(i).Item("IQC_QUERYASKTO"))
+                                qryAskTo.Value = dt.Rows(i).Item("IQC_QUERYASKTO")
                             End If
                         End If
                     Else
@@ -290,13 +283,9 @@ Partial Public Class NS_DischargeRequest
                             sText += "</tr>"
                         End If
                         If i = dt.Rows.Count - 1 Then
-                            If IsDBNull(dt.Rows(i).Item("QUERY")) Then
-                                txtQuery.Value = IIf(IsDBNull(dt.Rows(i).Item("QUERY")), "", dt.Rows(i).Item("QUERY"))
-                            Else
-                                txtQuery.Value = IIf(IsDBNull(dt.Rows(i).Item("QUERY")), "", dt.Rows(i).Item("QUERY"))
-                            End If
+                            txtQuery.Value = IIf(IsDBNull(dt.Rows(i).Item("QUERY")), "", dt.Rows(i).Item("QUERY"))
                             If Not IsDBNull(dt.Rows(i).Item("IQC_QUERYASKTO")) Then
-                                qryAskTo.Value = IIf(IsDBNull(dt.Rows(i).Item("IQC_QUERYASKTO")), "", dt.Rows(i).Item("IQC_QUERYASKTO"))
+                                qryAskTo.Value = dt.Rows(i).Item("IQC_QUERYASKTO")
                             End If
                         End If
                     End If

@@ -20,16 +20,11 @@ Partial Class NS_DischargeRequest
         Try
             Dim objBll As New InsuranceBLL
             Dim Dt As DataTable
-            Dim patientType As String
-            Dim doccode As String
-            Dim vscslno As String
-            Dim patientno As String
             ' The file link and the attachment image start hidden and are shown only when matching
             ' attachments are found.
             _a_file.Visible = False
             ImageFile.Visible = False
 
-            Dim genFun As New GenFunction
             ' A missing Slno key throws here, and so does an empty result at Rows(0). The Catch
             ' only logs, so the page is left unfilled and the grid is never bound. QueryString
             ' keys ignore case, so "Slno" and "SlNo" read the same value.
@@ -83,15 +78,12 @@ Partial Class NS_DischargeRequest
                 divLbl_Scheme.InnerText = _Dt.Rows(0)("SCC_DESC")
             End If
             If IsDBNull(_Dt.Rows(0)("ipop")) = False Then
-                patientType = _Dt.Rows(0)("ipop")
                 hdnpatyp.Value = _Dt.Rows(0)("ipop")
             End If
             If IsDBNull(_Dt.Rows(0)("DO_CODE")) = False Then
-                doccode = _Dt.Rows(0)("DO_CODE")
                 hdndoc.Value = _Dt.Rows(0)("DO_CODE")
             End If
             If IsDBNull(_Dt.Rows(0)("VSC_SLNO")) = False Then
-                vscslno = _Dt.Rows(0)("VSC_SLNO")
                 hdnvscslno.Value = _Dt.Rows(0)("VSC_SLNO")
             End If
             If IsDBNull(_Dt.Rows(0)("VSCSLNO")) = False Then
@@ -99,7 +91,6 @@ Partial Class NS_DischargeRequest
             End If
             If IsDBNull(_Dt.Rows(0)("IP_NO")) = False Then
                 hdnPtNo.Value = _Dt.Rows(0)("IP_NO")
-                patientno = _Dt.Rows(0)("IP_NO")
             End If
             If IsDBNull(_Dt.Rows(0)("DO_CODE")) = False Then
                 hdnDoCode.Value = _Dt.Rows(0)("DO_CODE")
@@ -163,8 +154,6 @@ Partial Class NS_DischargeRequest
                     End If
                 End If
 
-                Dim MyFolder As String = ""
-                Dim PartiualSeq As String = ""
                 Dim PartiualSeq1 As String = ""
                 ' A missing Status value is stored as "" rather than Nothing.
                 hdnPreReqStatus.Value = IIf(IsNothing(Request.QueryString("Status")), "", Request.QueryString("Status"))
@@ -179,7 +168,7 @@ Partial Class NS_DischargeRequest
                 If dt2.Rows.Count > 0 Then
                     For j = 0 To dt2.Rows.Count - 1
                         ' SlNo is a 1-based running number that is only shown in the grid.
-                        PartiualSeq1 = Val(j) + 1
+                        PartiualSeq1 = j + 1
 
                         Dim row As DataRow = dt1.NewRow
 
@@ -210,8 +199,6 @@ Partial Class NS_DischargeRequest
 
             Else
                 Me.ViewState("Weburlreplcd") = ""
-                Dim Weburlreplcd As Object
-                Weburlreplcd = Me.ViewState("Weburlreplcd")
                 If ((Me.ViewState("Weburlreplcd") <> Nothing) Or (Me.ViewState("Weburlreplcd") <> "")) Then
                     ImageFile.Visible = True
                     ImageFile.Style("display") = "normal"
@@ -242,7 +229,6 @@ Partial Class NS_DischargeRequest
         Try
             Dim Fb As New Cylaza.Mediware.CAS.Domain.InsuranceBLL()
             Dim _Dt As New DataTable
-            Dim dt As New DataTable
             Dim _genFun As New GenFunction
             Dim doctorMailId As String
             Dim userMailId As String

@@ -51,13 +51,4 @@ Namespace Cylaza.Mediware.CAS.Domain
 
     Public Class CeedDto
     End Class
-
-    Public Class EclaimResubmissionDto
-    End Class
-
-    Public Class InsuranceDto
-    End Class
-
-    Public Class InsurancePreRequestMasterDto
-    End Class
 End Namespace
