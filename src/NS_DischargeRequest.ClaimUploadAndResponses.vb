@@ -63,29 +63,26 @@ Partial Class NS_DischargeRequest
 
     <WebMethod()>
     Public Shared Function LoadResponse(paramData As Dictionary(Of String, String)) As String
-        Dim objDischarge As New CeedBLL()
-        Dim code As String
+        Dim objCeedBLL As New CeedBLL()
+        Dim result As String
         Try
-            Dim packageCode As String = ""
+            Dim visitNo As String = ""
             Dim Pt_no As String = ""
             Dim DoCode As String = ""
             ' Row numbering starts at 1 and rises by one per returned row.
-            Dim res As Integer = 1
-            packageCode = paramData("visitNo").Trim()
+            Dim rowNo As Integer = 1
+            visitNo = paramData("visitNo").Trim()
             Pt_no = paramData("ptno").Trim()
             DoCode = paramData("doCode").Trim()
             Dim tbl As DataTable
-            tbl = objDischarge.LoadResponse(Pt_no, DoCode, packageCode)
-            Dim str As String
+            tbl = objCeedBLL.LoadResponse(Pt_no, DoCode, visitNo)
 
             If tbl.Rows.Count > 0 Then
-                Dim respTable As DataTable
-                respTable = tbl
                 Dim htmlTable As String = "<table style='width:100%;font-size: 13px !important;' class='TableData FS11 TableDataHover CommonTable dataTable'>" &
                                         "<thead><th>Sl#</th><th>Date</th><th>Message</th></thead><tbody style='font-size: 12px !important;'>"
-                For Each tRow As DataRow In respTable.Rows
+                For Each tRow As DataRow In tbl.Rows
                     htmlTable &= "<tr>"
-                    htmlTable &= "<td style='text-align:center'>" & res & "</td>"
+                    htmlTable &= "<td style='text-align:center'>" & rowNo & "</td>"
                     ' The invariant culture keeps the AM/PM marker and date separators the same
                     ' whatever the server culture is.
                     htmlTable &= "<td>" & CDate(tRow("CLD_EDTDATE")).ToString("dd/MM/yyyy hh:mm:ss tt", CultureInfo.InvariantCulture) & "</td>"
@@ -93,13 +90,12 @@ Partial Class NS_DischargeRequest
                     ' pre-wrap keeps its line breaks.
                     htmlTable &= "<td style='white-space: pre-wrap;max-width: 300px;'>" & HttpUtility.HtmlEncode(tRow("CLC_MSG").ToString()) & "</td>"
                     htmlTable &= "</tr>"
-                    res += 1
+                    rowNo += 1
                 Next
                 htmlTable &= "</tbody></table>"
-                code = htmlTable
+                result = htmlTable
             Else
-                str = "No response found."
-                code = str
+                result = "No response found."
             End If
 
 
@@ -110,7 +106,7 @@ Partial Class NS_DischargeRequest
             ' string, which the caller can tell apart from "No response found."
             Return ""
         End Try
-        Return code
+        Return result
     End Function
 
     Private Sub SetPager()

@@ -23,8 +23,8 @@ Partial Public Class NS_DischargeRequest
     Private Sub LoadPageContent()
         Try
             Dim objSvr As New InsuranceBLL
-            Dim genCode As String
-            Dim genslno As String = ""
+            Dim patientType As String
+            Dim visitNo As String = ""
             Dim ipSlno As String
             ImgClaim.Visible = False
             ImageFile.Visible = False
@@ -74,7 +74,7 @@ Partial Public Class NS_DischargeRequest
                 divLbl_Scheme.InnerText = _Dt.Rows(0)("SCC_DESC")
             End If
             If Not IsDBNull(_Dt.Rows(0)("ipop")) Then
-                genCode = _Dt.Rows(0)("ipop")
+                patientType = _Dt.Rows(0)("ipop")
 
                 hdnpatyp.Value = _Dt.Rows(0)("ipop")
             End If
@@ -111,12 +111,12 @@ Partial Public Class NS_DischargeRequest
             End If
             ' An "ipop" value of OP uses VSCSLNO, IP uses IP_NO, and anything else, including
             ' null, sends an empty number.
-            If genCode = "OP" Then
-                genslno = hdn_vslno.Value
-            ElseIf genCode = "IP" Then
-                genslno = ipSlno
+            If patientType = "OP" Then
+                visitNo = hdn_vslno.Value
+            ElseIf patientType = "IP" Then
+                visitNo = ipSlno
             Else
-                genslno = ""
+                visitNo = ""
             End If
 
             Dim obj As New InsuranceBLL
@@ -141,7 +141,7 @@ Partial Public Class NS_DischargeRequest
             dtCl.Columns.Add("sfilepath")
             dtCl.Columns.Add("IQC_SLNO")
             dtCl.Columns.Add("pdnslno")
-            dtFl = obj.GetInsuranceClaimfiles(Request.QueryString("Slno").ToString, _Dt.Rows(0)("PT_NO"), genslno, genCode)
+            dtFl = obj.GetInsuranceClaimfiles(Request.QueryString("Slno").ToString, _Dt.Rows(0)("PT_NO"), visitNo, patientType)
 
 
             If dtFl.Rows.Count > 0 Then
@@ -236,18 +236,18 @@ Partial Public Class NS_DischargeRequest
                 End If
                 ' ToTable copies only the filtered rows. Later reads of _Dt.Rows still see every
                 ' row, because a RowFilter affects only the view.
-                Dim dtOA2 As DataTable = _Dt.DefaultView.ToTable
-                If dtOA2.Rows.Count > 0 Then
-                    For x = 0 To dtOA2.Rows.Count - 1
+                Dim dtFiltered As DataTable = _Dt.DefaultView.ToTable
+                If dtFiltered.Rows.Count > 0 Then
+                    For x = 0 To dtFiltered.Rows.Count - 1
                         ' Approval file numbering restarts at 1 for the filtered rows.
                         slNopath = x + 1
                         dtRow = dt.NewRow
                         dtRow("SlNo") = slNopath
-                        dtRow("apprfile") = dtOA2.Rows(x)("apprfilepath").ToString()
-                        dtRow("apprfilepath") = uwebUrl & "/" & patientFoldername & hdnPtNo.Value & "/" & hidFolderName.Value.Trim() & "/" & dtOA2.Rows(x)("apprfilepath")
-                        dtRow("IQC_SLNO") = dtOA2.Rows(x)("IQC_SLNO").ToString()
-                        dtRow("IDN_SEQUENCE") = dtOA2.Rows(x)("IDN_SEQUENCE").ToString()
-                        dtRow("IDN_QUERYSEQUENCE") = dtOA2.Rows(x)("IDN_QUERYSEQUENCE").ToString()
+                        dtRow("apprfile") = dtFiltered.Rows(x)("apprfilepath").ToString()
+                        dtRow("apprfilepath") = uwebUrl & "/" & patientFoldername & hdnPtNo.Value & "/" & hidFolderName.Value.Trim() & "/" & dtFiltered.Rows(x)("apprfilepath")
+                        dtRow("IQC_SLNO") = dtFiltered.Rows(x)("IQC_SLNO").ToString()
+                        dtRow("IDN_SEQUENCE") = dtFiltered.Rows(x)("IDN_SEQUENCE").ToString()
+                        dtRow("IDN_QUERYSEQUENCE") = dtFiltered.Rows(x)("IDN_QUERYSEQUENCE").ToString()
                         dtRow.EndEdit()
                         dt.Rows.Add(dtRow)
                     Next
@@ -433,10 +433,10 @@ Partial Public Class NS_DischargeRequest
             If Request("Status") = "Y" Then
             End If
         Catch ex As Exception
-            Dim strFuncObj As New GenFunction
+            Dim objGen As New GenFunction
             ' The exception is logged with method name and raw URL and is not rethrown. The page
             ' renders with whatever was filled before the failure.
-            strFuncObj.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            objGen.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
     End Sub
 #End Region

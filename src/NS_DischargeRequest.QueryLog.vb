@@ -58,14 +58,14 @@ Partial Public Class NS_DischargeRequest
             Dim dt As DataTable
             dt = obj.GetQueryData(Request.QueryString("Slno").ToString(), "R", "")
             Dim sText As String
-            Dim l As Integer = 0
-            Dim dt1 As Object
+            Dim externalHeader As Integer = 0
+            Dim lastDate As Object
             If Not IsNothing(dt) AndAlso dt.Rows.Count > 0 Then
                 sText = "<table id='tblIssItem' class='mdl_rigt_cntnt_table CommonTable' style='width:100%;height:auto;colour:black; border:none;padding:7px;'>"
-                ' dt1 holds the QDATE of the last date header written, and it is shared by
+                ' lastDate holds the QDATE of the last date header written, and it is shared by
                 ' internal and external rows. A date row is emitted only when QDATE differs from
                 ' it, so rows must come grouped by date or the same date header repeats.
-                dt1 = IIf(IsDBNull(dt.Rows(0).Item("QDATE")), "", dt.Rows(0).Item("QDATE"))
+                lastDate = IIf(IsDBNull(dt.Rows(0).Item("QDATE")), "", dt.Rows(0).Item("QDATE"))
 
                 For i As Integer = 0 To dt.Rows.Count - 1
 
@@ -80,7 +80,7 @@ Partial Public Class NS_DischargeRequest
                             sText &= IIf(IsDBNull(dt.Rows(i).Item("QDATE")), "", dt.Rows(i).Item("QDATE"))
                             sText += "</strong><img src='../Img/print.png' alt='Print' title='Print Query Log' style='border: none;float:right;display:none;' id='btnPrint'></td></tr>"
                         Else
-                            If dt1 <> IIf(IsDBNull(dt.Rows(i).Item("QDATE")), "", dt.Rows(i).Item("QDATE")) Then
+                            If lastDate <> IIf(IsDBNull(dt.Rows(i).Item("QDATE")), "", dt.Rows(i).Item("QDATE")) Then
 
                                 ' Internal date rows are hidden with display:none, unlike the
                                 ' visible HeadDt rows written for external queries.
@@ -88,7 +88,7 @@ Partial Public Class NS_DischargeRequest
                                 sText &= IIf(IsDBNull(dt.Rows(i).Item("QDATE")), "", dt.Rows(i).Item("QDATE"))
                                 sText += "</strong></td></tr>"
 
-                                dt1 = IIf(IsDBNull(dt.Rows(i).Item("QDATE")), "", dt.Rows(i).Item("QDATE"))
+                                lastDate = IIf(IsDBNull(dt.Rows(i).Item("QDATE")), "", dt.Rows(i).Item("QDATE"))
                             End If
                         End If
                         ' Only ASK, REP and EXTSUBMIT produce a row. Any other TYPE adds nothing
@@ -192,20 +192,20 @@ Partial Public Class NS_DischargeRequest
                             End If
                         End If
                     Else
-                        ' l marks that the "External Query-" header has been written, so it
-                        ' appears once, before the first external row.
-                        If l = 0 Then
+                        ' externalHeader marks that the "External Query-" header has been written,
+                        ' so it appears once, before the first external row.
+                        If externalHeader = 0 Then
                             sText += "<tr><td  style=' display:none;'  ><strong>External Query-"
                             sText &= IIf(IsDBNull(dt.Rows(i).Item("QDATE")), "", dt.Rows(i).Item("QDATE"))
                             sText += "</strong><img src='../Img/print.png' alt='Print' title='Print Query Log' style='border: none;float:right;display:none;' id='btnPrint_e'></td></tr>"
-                            l = 1
+                            externalHeader = 1
                         Else
-                            If dt1 <> IIf(IsDBNull(dt.Rows(i).Item("QDATE")), "", dt.Rows(i).Item("QDATE")) Then
+                            If lastDate <> IIf(IsDBNull(dt.Rows(i).Item("QDATE")), "", dt.Rows(i).Item("QDATE")) Then
                                 ' External date rows are visible, centred HeadDt cells.
                                 sText += "<tr><td  class='HeadDt' colspan='1' align='center'><strong>"
                                 sText &= IIf(IsDBNull(dt.Rows(i).Item("QDATE")), "", dt.Rows(i).Item("QDATE"))
                                 sText += "</strong></td></tr>"
-                                dt1 = IIf(IsDBNull(dt.Rows(i).Item("QDATE")), "", dt.Rows(i).Item("QDATE"))
+                                lastDate = IIf(IsDBNull(dt.Rows(i).Item("QDATE")), "", dt.Rows(i).Item("QDATE"))
                             End If
                         End If
                         If dt.Rows(i).Item("TYPE") = "ASK" Then

@@ -109,9 +109,8 @@ Partial Class NS_DischargeRequest
             End If
 
 
-            Dim objBLL1 As New InsuranceBLL
-            Dim hcno As String
-            Dt = objBLL1.Getweblink()
+            Dim webPath As String
+            Dt = objBll.Getweblink()
             ' The first cell is the base of every attachment link. A null there throws and is
             ' logged by the Catch, so no files are listed.
             If IsDBNull(Dt.Rows(0)(0)) = True Then
@@ -119,7 +118,7 @@ Partial Class NS_DischargeRequest
                 Throw New Exception("Field HOC_WEB_IMAGEPATH in hospital table is empty")
 
             Else
-                hcno = Dt.Rows(0)(0).ToString
+                webPath = Dt.Rows(0)(0).ToString
             End If
 
             Dim dt1 As New DataTable
@@ -154,7 +153,7 @@ Partial Class NS_DischargeRequest
                     End If
                 End If
 
-                Dim PartiualSeq1 As String = ""
+                Dim slNo As String = ""
                 ' A missing Status value is stored as "" rather than Nothing.
                 hdnPreReqStatus.Value = IIf(IsNothing(Request.QueryString("Status")), "", Request.QueryString("Status"))
 
@@ -168,16 +167,16 @@ Partial Class NS_DischargeRequest
                 If dt2.Rows.Count > 0 Then
                     For j = 0 To dt2.Rows.Count - 1
                         ' SlNo is a 1-based running number that is only shown in the grid.
-                        PartiualSeq1 = j + 1
+                        slNo = j + 1
 
                         Dim row As DataRow = dt1.NewRow
 
-                        row("SlNo") = PartiualSeq1
+                        row("SlNo") = slNo
                         row("apprfile") = dt2.Rows(j)("apprfilepath").ToString
-                        ' This is the link to one attachment. For example, with hcno "H1", the
+                        ' This is the link to one attachment. For example, with webPath "H1", the
                         ' default folder "PatientDocs/", PT_NO "P100" and file "a.pdf", it gives
                         ' "H1/PatientDocs/P100/ProcedureRequest/a.pdf".
-                        row("apprfilepath") = hcno & "/" & patientdocs & hdnPtNo.Value & "/" & hidFolderName.Value.Trim() & "/" & dt2.Rows(j)("apprfilepath")
+                        row("apprfilepath") = webPath & "/" & patientdocs & hdnPtNo.Value & "/" & hidFolderName.Value.Trim() & "/" & dt2.Rows(j)("apprfilepath")
                         row("IQC_SLNO") = dt2.Rows(j)("IQC_SLNO").ToString
                         row("IDN_SEQUENCE") = dt2.Rows(j)("IDN_SEQUENCE").ToString
                         row("IDN_QUERYSEQUENCE") = dt2.Rows(j)("IDN_QUERYSEQUENCE").ToString
@@ -227,7 +226,7 @@ Partial Class NS_DischargeRequest
     ''' </summary>
     Private Sub LoadDefaultValues()
         Try
-            Dim Fb As New Cylaza.Mediware.CAS.Domain.InsuranceBLL()
+            Dim objBll As New Cylaza.Mediware.CAS.Domain.InsuranceBLL()
             Dim _Dt As New DataTable
             Dim _genFun As New GenFunction
             Dim doctorMailId As String
@@ -239,7 +238,7 @@ Partial Class NS_DischargeRequest
             Dim userMob As String
 
             [Module] = "ProcedureRequest"
-            _Dt = Fb.GetMailDetailsByProcedureId(Request.QueryString("Slno").ToString, [Module])
+            _Dt = objBll.GetMailDetailsByProcedureId(Request.QueryString("Slno").ToString, [Module])
 
             If IsDBNull(_Dt.Rows(0)("DocMail")) = False Then
                 doctorMailId = _Dt.Rows(0)("DocMail")
