@@ -69,13 +69,13 @@ Partial Class NS_DischargeRequest
         Try
             Dim SendMailsSmsData As New SendMailsSmsDetails
             Dim insure As New InsuranceBLL
-            Dim AST_list As New ArrayList
+            Dim apprCodeAry As New ArrayList
             Dim statusAry As New ArrayList
-            Dim Qty_List As New ArrayList
+            Dim expiryDateAry As New ArrayList
             Dim RejRemarks_List As New ArrayList
             Dim Rem_List As New ArrayList
-            Dim procDateAry As New ArrayList
-            Dim scheduleAry As New ArrayList
+            Dim apprDateAry As New ArrayList
+            Dim procCodeAry As New ArrayList
             Dim apprDt As Date
             Dim exDt As Date
             Dim actStatus As String
@@ -207,7 +207,7 @@ Partial Class NS_DischargeRequest
                             End If
                             statusAry.Add("A")
                             If txtAppCode.Text <> "" Then
-                                AST_list.Add(txtAppCode.Text.Replace("'", "''"))
+                                apprCodeAry.Add(txtAppCode.Text.Replace("'", "''"))
                             Else
                                 RunScript("ShowError('Warning','Please enter approval code.');", False)
                                 txtAppCode.Focus()
@@ -223,16 +223,16 @@ Partial Class NS_DischargeRequest
                             Else
                                 RejRemarks_List.Add("")
                             End If
-                            scheduleAry.Add(grdProcDetls.DataKeys(ind).Values(1).ToString())
-                            procDateAry.Add(apprDt)
-                            Qty_List.Add(exDt)
+                            procCodeAry.Add(grdProcDetls.DataKeys(ind).Values(1).ToString())
+                            apprDateAry.Add(apprDt)
+                            expiryDateAry.Add(exDt)
                             cnt = cnt + 1
                         ElseIf ddlStatus.SelectedItem.Value = "Reject" Then
                             statusAry.Add("R")
-                            AST_list.Add("")
-                            scheduleAry.Add(grdProcDetls.DataKeys(ind).Values(1).ToString())
-                            procDateAry.Add(apprDt)
-                            Qty_List.Add(exDt)
+                            apprCodeAry.Add("")
+                            procCodeAry.Add(grdProcDetls.DataKeys(ind).Values(1).ToString())
+                            apprDateAry.Add(apprDt)
+                            expiryDateAry.Add(exDt)
                             If txtRemarks.Text <> "" Then
                                 Rem_List.Add(txtRemarks.Text.Replace("'", "''"))
                             Else
@@ -288,8 +288,8 @@ Partial Class NS_DischargeRequest
                 If cnt > 0 Then
                     Dim proc_list As New StringBuilder
                     Dim status_list As New StringBuilder
-                    If scheduleAry.Count > 0 Then
-                        For ind = 0 To (scheduleAry.Count - 1)
+                    If procCodeAry.Count > 0 Then
+                        For ind = 0 To (procCodeAry.Count - 1)
                             proc_list.AppendLine(grdProcDetls.Rows(ind).Cells(2).Text)
                             proc_list.AppendLine(" ")
                         Next
@@ -413,10 +413,10 @@ Partial Class NS_DischargeRequest
                         Next
                     End If
                     If insure.ApproveProcedureRequest(grdProcDetls.DataKeys(0).Values(0).ToString(),
-                                            scheduleAry,
+                                            procCodeAry,
                                              Session("UserCode"),
                                             sign,
-                                             AST_list, procDateAry, Qty_List, Rem_List, RejRemarks_List,
+                                             apprCodeAry, apprDateAry, expiryDateAry, Rem_List, RejRemarks_List,
                                               statusAry, Session("HoCode"), actStatus, txtQuery.Value, hdnDoCode.Value, hdnPtNo.Value, qryAskTo.Value, Me.ViewState("items_app"), Me.ViewState("items_cl"), hdnpatyp.Value, SendMailsSmsData, sendmailsms, file_name_reqd_doc) = False Then
                         RunScript("ShowError('Warning','Failed to save.');", False)
                     Else
@@ -478,7 +478,6 @@ Partial Class NS_DischargeRequest
 
     <System.Web.Services.WebMethod()>
     Public Shared Function btnRemovAFileSatus(paramData As Dictionary(Of String, String)) As String
-        Dim response As String
         Dim divId As String = ""
         Dim flag As String = ""
         Dim vscslno As String
@@ -530,7 +529,6 @@ Partial Class NS_DischargeRequest
             objGenfun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
             Return False
         End Try
-        response = divId.ToString
-        Return response
+        Return divId
     End Function
 End Class
