@@ -430,8 +430,6 @@ Partial Public Class NS_DischargeRequest
                     divqryAskTo.Style("display") = "block"
                 End If
             End If
-            If Request("Status") = "Y" Then
-            End If
         Catch ex As Exception
             Dim objGen As New GenFunction
             ' The exception is logged with method name and raw URL and is not rethrown. The page
